@@ -23,7 +23,7 @@ Public Class MeasurementForm
         ' The sender's BackColor is set late-bound, so this one handler serves all four colour
         ' buttons.
         If MyColor.ShowDialog().ToString = "OK" Then sender.BackColor = MyColor.Color
-        Zm.F_Start = 1
+        SpectrumForm.F_Start = 1
     End Sub
 
     Private Sub Band_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Band.SelectedIndexChanged
@@ -61,43 +61,43 @@ Public Class MeasurementForm
             Else
                 HT0.Text = Str(1000 * nBand + 1)
             End If
-            H0.Text = Str(Zm.HF(nBand, 0))
-            H1.Text = Str(Zm.HF(nBand, 1))
-            H2.Text = Str(Zm.HF(nBand, 2))
-            H3.Text = Str(Zm.HF(nBand, 3))
-            H4.Text = Str(Zm.HF(nBand, 4))
-            H5.Text = Str(Zm.HF(nBand, 5))
-            H6.Text = Str(Zm.HF(nBand, 6))
-            H7.Text = Str(Zm.HF(nBand, 7))
-            H8.Text = Str(Zm.HF(nBand, 8))
-            H9.Text = Str(Zm.HF(nBand, 9))
-            H10.Text = Str(Zm.HF(nBand, 10))
+            H0.Text = Str(SpectrumForm._calibrationTable(nBand, 0))
+            H1.Text = Str(SpectrumForm._calibrationTable(nBand, 1))
+            H2.Text = Str(SpectrumForm._calibrationTable(nBand, 2))
+            H3.Text = Str(SpectrumForm._calibrationTable(nBand, 3))
+            H4.Text = Str(SpectrumForm._calibrationTable(nBand, 4))
+            H5.Text = Str(SpectrumForm._calibrationTable(nBand, 5))
+            H6.Text = Str(SpectrumForm._calibrationTable(nBand, 6))
+            H7.Text = Str(SpectrumForm._calibrationTable(nBand, 7))
+            H8.Text = Str(SpectrumForm._calibrationTable(nBand, 8))
+            H9.Text = Str(SpectrumForm._calibrationTable(nBand, 9))
+            H10.Text = Str(SpectrumForm._calibrationTable(nBand, 10))
 
-            Zm.F_h = 1
+            SpectrumForm._restartRequested = 1
             ' Focus moves to H0 first so that the Select below reads tab index 100.
             H0.Focus()
             Select Case Me.ActiveControl.TabIndex
                 Case 100
-                    Zm.Center.Text = Str(1000 * nBand + 1)
+                    SpectrumForm.Center.Text = Str(1000 * nBand + 1)
                 Case 101 To 109
-                    Zm.Center.Text = Str(1000 * nBand + 100 * (Me.ActiveControl.TabIndex - 100))
+                    SpectrumForm.Center.Text = Str(1000 * nBand + 100 * (Me.ActiveControl.TabIndex - 100))
                 Case 110
-                    Zm.Center.Text = Str(1000 * nBand + 999)
+                    SpectrumForm.Center.Text = Str(1000 * nBand + 999)
             End Select
-            Zm.Span.Text = "1"
+            SpectrumForm.Span.Text = "1"
             ' A centre of 1 is raised to 10, matching the first-row label for band 0.
-            If Val(Zm.Center.Text) = 1 Then Zm.Center.Text = "10"
+            If Val(SpectrumForm.Center.Text) = 1 Then SpectrumForm.Center.Text = "10"
         End If
     End Sub
 
     Private Sub MeasurementForm_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SAVEs.Click, EXITs.Click, Av.Click, GPIB.Click, BiasC.Click, Ic.Click
         Select Case sender.name
             Case "SAVEs"
-                Zm.F_disk = 1
+                SpectrumForm.F_disk = 1
             Case "EXITs"
                 Me.Visible = False
             Case "GPIB"
-                If GPIB.Checked Then Zm.F_Start = 1
+                If GPIB.Checked Then SpectrumForm.F_Start = 1
             Case "Av"
                 ' Tag toggles on each click, so a second click unchecks the radio button, which it
                 ' would not do by itself. A Tag of Nothing compares equal to 0.
@@ -106,10 +106,10 @@ Public Class MeasurementForm
             Case "Ic"
                 If Ic.Tag = 0 Then Ic.Tag = 1 Else Ic.Tag = 0
                 If Ic.Tag = 0 Then Ic.Checked = False
-                Zm.F_Start = 1
+                SpectrumForm.F_Start = 1
             Case "BiasC"
-                Zm.F_Flat.Checked = False
-                Zm.F_Start = 1
+                SpectrumForm.F_Flat.Checked = False
+                SpectrumForm.F_Start = 1
         End Select
     End Sub
 
@@ -118,11 +118,11 @@ Public Class MeasurementForm
     ''' </summary>
     Private Sub MeasurementForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Try
-            Test.Text = Str(Zm.Height - 150)
+            Test.Text = Str(SpectrumForm.Height - 150)
         Catch ex As Exception
             MsgBox("error", MsgBoxStyle.Critical)
         End Try
-        Zm.F_Start = 1
+        SpectrumForm.F_Start = 1
         nBand = Val(Mid(Band.SelectedItem, 1, 2))
         Select Case e.KeyCode
             Case Keys.Escape
@@ -132,7 +132,7 @@ Public Class MeasurementForm
                 If Mid(Me.ActiveControl.Name, 1, 1) = "H" Then
                     If Band.SelectedItem = "Off" Then
                     Else
-                        Zm.HF(nBand, Me.ActiveControl.TabIndex - 100) = Val(Me.ActiveControl.Text)
+                        SpectrumForm._calibrationTable(nBand, Me.ActiveControl.TabIndex - 100) = Val(Me.ActiveControl.Text)
                         If Me.ActiveControl.Name = "H10" Then
                             H0.Focus()
                             ' Enter on the last row moves on to the next band. Mod 13 wraps from
@@ -146,15 +146,15 @@ Public Class MeasurementForm
                         ' the value just stored.
                         Select Case Me.ActiveControl.TabIndex
                             Case 100
-                                Zm.Center.Text = Str(1000 * nBand + 1)
+                                SpectrumForm.Center.Text = Str(1000 * nBand + 1)
                             Case 101 To 109
-                                Zm.Center.Text = Str(1000 * nBand + 100 * (Me.ActiveControl.TabIndex - 100))
+                                SpectrumForm.Center.Text = Str(1000 * nBand + 100 * (Me.ActiveControl.TabIndex - 100))
                             Case 110
-                                Zm.Center.Text = Str(1000 * nBand + 999)
+                                SpectrumForm.Center.Text = Str(1000 * nBand + 999)
                         End Select
-                        Zm.Span.Text = "1"
-                        If Val(Zm.Center.Text) = 1 Then Zm.Center.Text = "10"
-                        Zm.F_h = 1
+                        SpectrumForm.Span.Text = "1"
+                        If Val(SpectrumForm.Center.Text) = 1 Then SpectrumForm.Center.Text = "10"
+                        SpectrumForm._restartRequested = 1
                     End If
                 End If
             Case Keys.PageUp
@@ -163,7 +163,7 @@ Public Class MeasurementForm
                 If Mid(Me.ActiveControl.Name, 1, 1) = "H" Then
                     If Band.SelectedItem = "Off" Then
                     Else
-                        Zm.HF(nBand, Me.ActiveControl.TabIndex - 100) = Val(Me.ActiveControl.Text)
+                        SpectrumForm._calibrationTable(nBand, Me.ActiveControl.TabIndex - 100) = Val(Me.ActiveControl.Text)
                     End If
                 End If
             Case Keys.PageDown
@@ -171,7 +171,7 @@ Public Class MeasurementForm
                 If Mid(Me.ActiveControl.Name, 1, 1) = "H" Then
                     If Band.SelectedItem = "Off" Then
                     Else
-                        Zm.HF(nBand, Me.ActiveControl.TabIndex - 100) = Val(Me.ActiveControl.Text)
+                        SpectrumForm._calibrationTable(nBand, Me.ActiveControl.TabIndex - 100) = Val(Me.ActiveControl.Text)
                     End If
                 End If
             Case Keys.Up
@@ -179,7 +179,7 @@ Public Class MeasurementForm
                 If Mid(Me.ActiveControl.Name, 1, 1) = "H" Then
                     If Band.SelectedItem = "Off" Then
                     Else
-                        Zm.HF(nBand, Me.ActiveControl.TabIndex - 100) = Val(Me.ActiveControl.Text)
+                        SpectrumForm._calibrationTable(nBand, Me.ActiveControl.TabIndex - 100) = Val(Me.ActiveControl.Text)
                     End If
                 End If
             Case Keys.Down
@@ -187,7 +187,7 @@ Public Class MeasurementForm
                 If Mid(Me.ActiveControl.Name, 1, 1) = "H" Then
                     If Band.SelectedItem = "Off" Then
                     Else
-                        Zm.HF(nBand, Me.ActiveControl.TabIndex - 100) = Val(Me.ActiveControl.Text)
+                        SpectrumForm._calibrationTable(nBand, Me.ActiveControl.TabIndex - 100) = Val(Me.ActiveControl.Text)
                     End If
                 End If
 
@@ -195,8 +195,8 @@ Public Class MeasurementForm
     End Sub
 
     Private Sub Gmode_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Div.SelectedIndexChanged, Gmode.SelectedIndexChanged, Pol.SelectedIndexChanged
-        Zm.F_Start = 1
-        If sender.name = "Div" Then Zm.F_Flat.Checked = False
+        SpectrumForm.F_Start = 1
+        If sender.name = "Div" Then SpectrumForm.F_Flat.Checked = False
     End Sub
 
 End Class

@@ -50,48 +50,49 @@ Public Class SpectrumForm
         ' errors in LoadBase or SaveBase. LA moves to the next COM port and resumes at LoopP.
         On Error GoTo LA
         '-----初期値の設定------
+        Me.Hide()
         Me.Show()
-        Zs.Show()
+        MeasurementForm.Show()
         ' 'Start' makes LoadBase read gigast.txt without a dialog; LoadBase clears the Tag
         ' afterwards.
-        Zs.SAVEs.Tag = "Start"
+        MeasurementForm.SAVEs.Tag = "Start"
         Me.Focus()
         _filePath = "gigast.txt"
         Call LoadBase() 'Get panel info from disk
-        Me.Width = Val(Zs.DispsizeX.Text)
-        Me.Height = Val(Zs.DispsizeY.Text)
+        Me.Width = Val(MeasurementForm.DispsizeX.Text)
+        Me.Height = Val(MeasurementForm.DispsizeY.Text)
 
         ' Places this window's right edge, or half the screen width when that edge is past 80% of
         ' it: on a 1920-pixel screen, beyond 1536 moves to 960.
         Dim screen As Rectangle = System.Windows.Forms.Screen.PrimaryScreen.Bounds
         Dim SW As Integer = screen.Width
-        Zs.Left = Me.Left + Me.Width
-        Zs.Visible = False
-        If Zs.Left > SW * 0.8 Then
-            Zs.Left = SW / 2
+        MeasurementForm.Left = Me.Left + Me.Width
+        MeasurementForm.Visible = False
+        If MeasurementForm.Left > SW * 0.8 Then
+            MeasurementForm.Left = SW / 2
         End If
         Me.KeyPreview = True
-        Zs.GPIB.Visible = False
-        Zs.AutoAdj.Visible = False
+        MeasurementForm.GPIB.Visible = False
+        MeasurementForm.AutoAdj.Visible = False
         F_disk = 0
         F_Start = 0
         _restartRequested = 0
-        Zs.AutoAdj.Checked = False
+        MeasurementForm.AutoAdj.Checked = False
         j = 250
         '------CPUポートの指定------
         For Each CP1 As String In My.Computer.Ports.SerialPortNames
-            Zs.ComP.Items.Add(CP1)
+            MeasurementForm.ComP.Items.Add(CP1)
         Next
 LoopP:
         Do
             ' LoopP is the full restart: the port is closed and reopened with the name selected in
-            ' Zs.ComP.
+            ' MeasurementForm.ComP.
             If Sr.IsOpen Then Sr.Close()
-            Sr.PortName = Zs.ComP.Text
+            Sr.PortName = MeasurementForm.ComP.Text
             Sr.Open()
             '------- 定数の設定 --------
             nAve = 0
-            Zs.Av.Checked = False
+            MeasurementForm.Av.Checked = False
             ' Myy(500) is set only here; the Dot-mode erase of the last segment ends at it.
             For i = 0 To 512
                 Myy(i) = _plotBottom
@@ -112,8 +113,8 @@ LoopP:
                 _plotBottom = _plotBottom - (_plotBottom - _plotTop) Mod 8
                 _plotRight = _plotRight - (_plotRight - _plotLeft) Mod 10
 
-                Zs.DispsizeX.Text = Str(Me.Width)
-                Zs.DispsizeY.Text = Str(Me.Height)
+                MeasurementForm.DispsizeX.Text = Str(Me.Width)
+                MeasurementForm.DispsizeY.Text = Str(Me.Height)
                 '捗度の決定
                 _pixelsPerXStep = (_plotRight - _plotLeft) / 500
                 _pixelsPerDb = (_plotBottom - _plotTop) / 80
@@ -148,7 +149,7 @@ LoopP:
                 Vs.Height = _plotBottom - _plotTop + 35
                 F_Single.Tag = "0"
                 '背景色の指定
-                dMouse.BackColor = Zs.Back.BackColor
+                dMouse.BackColor = MeasurementForm.Back.BackColor
                 ' Sized to the whole window for SaveBmp's screen capture.
                 _bmp = New Bitmap(Me.Width, Me.Height)
                 ' Spans over 500 are cut to a multiple of 500 and swept in steps of 10000. mK then
@@ -178,7 +179,7 @@ LoopP:
                 F_info = ""
                 Select Case Mode.Text
                     Case "Off", "SG"
-                        _dBSuffix = Zs.dBunit.Text
+                        _dBSuffix = MeasurementForm.dBunit.Text
                         For i = 0 To 500
                             mCen = _startFrequency + Val(Span.Text) * i / 500 - 0.5
                             Select Case mCen
@@ -192,7 +193,7 @@ LoopP:
                                     ' band, using columns 0-10. Example: mCen 1234 gives band 1,
                                     ' column 2, Ng 34 and Gx = (T(1,3) - T(1,2))*34/100.
                                     Gx = (_calibrationTable(Nband, YDIV1 + 1) - _calibrationTable(Nband, YDIV1)) * Ng / 100
-                                    Select Case Zs.Div.Text
+                                    Select Case MeasurementForm.Div.Text
                                         Case "10"
                                             Y(i) = (_calibrationTable(Nband, YDIV1) + Gx) * _pixelsPerDb
                                         Case "2"
@@ -209,14 +210,14 @@ LoopP:
                         ' When this changes Vs, Vs_ValueChanged sets F_Start = 2, so the first
                         ' sweep is followed by a fresh layout pass.
                         Vs.Value = 0
-                        Zs.Div.Text = "2"
-                        Zs.Gmode.Text = "Dot"
+                        MeasurementForm.Div.Text = "2"
+                        MeasurementForm.Gmode.Text = "Dot"
 
                     Case "TG"
                         _dBSuffix = "dB"
                         For i = 0 To 500
                             If F_Flat.Checked And Not F_Hold.Checked Then
-                                Select Case Zs.Div.Text
+                                Select Case MeasurementForm.Div.Text
                                     Case "10"
                                         ' Myy holds the last trace and 70 is the initial _plotTop,
                                         ' so Y(i) is each point's distance below the top less the
@@ -272,8 +273,8 @@ LoopP:
                 tmp(17) = SG_Freq \ 65536 Mod 256
                 tmp(18) = SG_Freq \ 16777216 Mod 256
 
-                Me.BackColor = Zs.Back.BackColor
-                g.Clear(Zs.Back.BackColor)
+                Me.BackColor = MeasurementForm.Back.BackColor
+                g.Clear(MeasurementForm.Back.BackColor)
                 myFont = New System.Drawing.Font("Arial", 8)
                 '============================================================================================================
                 '   周波数パラメータからのメッセージの送信
@@ -353,7 +354,7 @@ LoopP:
                         SG_Freq = (Val(SG.Text) + (j - 250) / 500 * Val(Span.Text)) * 10000
                         j = j + 5
                         If j = 500 Then j = 0
-                        Zs.Ic.Checked = False
+                        MeasurementForm.Ic.Checked = False
                         tmp(15) = SG_Freq Mod 256
                         tmp(16) = SG_Freq \ 256 Mod 256
                         tmp(17) = SG_Freq \ 65536 Mod 256
@@ -368,7 +369,7 @@ LoopP:
                     Sr.Write(tmp, 0, 32)
 
                     '=========================================================================================================================
-                    myBrush = New SolidBrush(Zs.Back.BackColor)
+                    myBrush = New SolidBrush(MeasurementForm.Back.BackColor)
                     g.FillRectangle(myBrush, _plotLeft, _plotTop - 18, 173, 13)
                     F_info = "REF    Sample"
                     myBrush = New SolidBrush(Color.Black)
@@ -399,7 +400,7 @@ LoopP:
                             F_Flat.Visible = False
                     End Select
                     g.DrawString(F_info, myFont, myBrush, _plotRight + 3, _plotTop + 130)
-                    myBrush = New SolidBrush(Zs.Back.BackColor)
+                    myBrush = New SolidBrush(MeasurementForm.Back.BackColor)
 
                     '================= PLOT 文字の削除
                     If F_Start <> 3 Then
@@ -409,13 +410,13 @@ LoopP:
                     '------- GID の表示 10 -----------
                     myFont = New System.Drawing.Font("Arial", 8)
                     myBrush = New SolidBrush(Color.Black)
-                    myPen = New Pen(Zs.Line.BackColor)
+                    myPen = New Pen(MeasurementForm.Line.BackColor)
 
                     ' Eight divisions, labelled downward from 0 in steps of 10 or 2, up to 80 or
                     ' 16.
                     For Sweep_Position = _plotTop To _plotBottom Step (_plotBottom - _plotTop) \ 8
                         g.DrawLine(myPen, _plotLeft, Sweep_Position, _plotRight, Sweep_Position)
-                        Select Case Zs.Div.Text
+                        Select Case MeasurementForm.Div.Text
                             Case "10"
                                 F_info = Format$(10 * ((Sweep_Position - _plotTop) \ ((_plotBottom - _plotTop) \ 8)), "#0")
                             Case "2"
@@ -429,7 +430,7 @@ LoopP:
                     Select Case Mode.Text
                         Case "Off", "SG"
                             g.DrawString(" RBW", myFont, myBrush, _plotRight + 20, _plotTop + 60)
-                            If Zs.Ic.Checked Then g.DrawString("*", myFont, myBrush, _plotLeft, _plotTop - 15)
+                            If MeasurementForm.Ic.Checked Then g.DrawString("*", myFont, myBrush, _plotLeft, _plotTop - 15)
                     End Select
                     g.DrawString(" Mode", myFont, myBrush, _plotRight + 20, _plotTop + 95)
                     g.DrawString("Pause", myFont, myBrush, _plotRight + 2, _plotTop + 165)
@@ -449,16 +450,16 @@ LoopP:
 
                         F_info = Format$(_startFrequency, "####.000")
                         g.DrawString(F_info, myFont, myBrush, _plotLeft - 25, _plotBottom + 6)
-                        Select Case Zs.Pol.Text
+                        Select Case MeasurementForm.Pol.Text
                             Case "+"
                                 dMouse.ForeColor = Color.Blue
                                 myBrush = New SolidBrush(Color.Blue)
-                                F_info = Format$(Val(Center.Text) + Val(Zs.OffSet.Text), "####.000")
+                                F_info = Format$(Val(Center.Text) + Val(MeasurementForm.OffSet.Text), "####.000")
                                 g.DrawString(F_info, myFont, myBrush, 15 + (_plotRight - _plotLeft) / 2, _plotBottom + 20)
-                                F_info = Format$(Val(Center.Text) + Val(Zs.OffSet.Text) + Val(Span.Text) / 2, "####.000")
+                                F_info = Format$(Val(Center.Text) + Val(MeasurementForm.OffSet.Text) + Val(Span.Text) / 2, "####.000")
                                 g.DrawString(F_info, myFont, myBrush, _plotRight - 30, _plotBottom + 20)
 
-                                F_info = Format$(_startFrequency + Val(Zs.OffSet.Text), "####.000")
+                                F_info = Format$(_startFrequency + Val(MeasurementForm.OffSet.Text), "####.000")
                                 g.DrawString(F_info, myFont, myBrush, _plotLeft - 25, _plotBottom + 20)
 
                             ' With polarity '-' the axis runs backwards: start+offset is drawn on
@@ -466,13 +467,13 @@ LoopP:
                             Case "-"
                                 dMouse.ForeColor = Color.Blue
                                 myBrush = New SolidBrush(Color.Blue)
-                                F_info = Format$(Val(Center.Text) + Val(Zs.OffSet.Text), "####.000")
+                                F_info = Format$(Val(Center.Text) + Val(MeasurementForm.OffSet.Text), "####.000")
                                 g.DrawString(F_info, myFont, myBrush, 15 + (_plotRight - _plotLeft) / 2, _plotBottom + 20)
 
-                                F_info = Format$(_startFrequency + Val(Zs.OffSet.Text), "####.000")
+                                F_info = Format$(_startFrequency + Val(MeasurementForm.OffSet.Text), "####.000")
                                 g.DrawString(F_info, myFont, myBrush, _plotRight - 30, _plotBottom + 20)
 
-                                F_info = Format$(Val(Center.Text) + Val(Zs.OffSet.Text) + Val(Span.Text) / 2, "####.000")
+                                F_info = Format$(Val(Center.Text) + Val(MeasurementForm.OffSet.Text) + Val(Span.Text) / 2, "####.000")
                                 g.DrawString(F_info, myFont, myBrush, _plotLeft - 25, _plotBottom + 20)
                         End Select
                     End If
@@ -482,12 +483,12 @@ LoopP:
                         Case "180"
                             ENR = 0
                         Case "30"
-                            ENR = Val(Zs.RBW30.Text)
+                            ENR = Val(MeasurementForm.RBW30.Text)
                         Case "15"
-                            ENR = Val(Zs.RBW15.Text)
+                            ENR = Val(MeasurementForm.RBW15.Text)
                     End Select
                     myBrush = New SolidBrush(Color.Black)
-                    F_info = Str(Val(Zs.dBvalue.Text) - Vs.Value) + _dBSuffix + "     " + Str(min)
+                    F_info = Str(Val(MeasurementForm.dBvalue.Text) - Vs.Value) + _dBSuffix + "     " + Str(min)
                     g.DrawString(F_info, myFont, myBrush, _plotLeft + 10, _plotTop - 20)
                     ' Readings per plotted point; each is two bytes, low byte first, and the point
                     ' keeps the largest.
@@ -533,7 +534,7 @@ LoopP:
                                         End Select
                                         ' GAIN scales the difference by 10^(GAIN/200): GAIN 200
                                         ' gives x10.
-                                        Y0 = (avA(Fx) - avB(Fx)) * 10 ^ (Val(Zs.GAIN.Text) / 200)
+                                        Y0 = (avA(Fx) - avB(Fx)) * 10 ^ (Val(MeasurementForm.GAIN.Text) / 200)
                                         If _peakData(i) < Y0 Then _peakData(i) = Y0
 
                                     Case "Off", "TG", "SG"
@@ -553,7 +554,7 @@ LoopP:
                                         ' later frame goes out with bit 3 set and only avB is
                                         ' plotted; the first reading of each sweep still lands in
                                         ' avA.
-                                        If Zs.Ic.Checked = False Then
+                                        If MeasurementForm.Ic.Checked = False Then
                                             Nab = 1
                                             Y0 = avB(Fx)
                                         End If
@@ -563,11 +564,11 @@ LoopP:
                         Next fdat
                         '--------- Discpray Background Color -------------------
                         If F_Hold.Checked Then
-                            FillColor = Zs.Hold.BackColor
+                            FillColor = MeasurementForm.Hold.BackColor
                         Else
-                            FillColor = Zs.Back.BackColor
+                            FillColor = MeasurementForm.Back.BackColor
                         End If
-                        Select Case Zs.Gmode.Text
+                        Select Case MeasurementForm.Gmode.Text
                             Case "Line"
                                 myBrush = New SolidBrush(FillColor)
                                 g.FillRectangle(myBrush, _plotLeft + (_pixelsPerXStep * i), Myy(i), _pixelsPerXStep, _plotBottom - Myy(i))
@@ -581,36 +582,36 @@ LoopP:
                                 ' x5 - 280 equals 5*(y - 70) + 70. It stretches distances below y
                                 ' = 70 (the initial _plotTop) fivefold for the 2 dB scale, so it
                                 ' is tied to _plotTop being 70.
-                                XP0 = (_plotBottom - (_pixelsPerUnit * _peakData(i)) - _pixelsPerDb * (80 - Val(Zs.ENR.Text) / 10)) * 5 - 280
+                                XP0 = (_plotBottom - (_pixelsPerUnit * _peakData(i)) - _pixelsPerDb * (80 - Val(MeasurementForm.ENR.Text) / 10)) * 5 - 280
                             Case "TG"
-                                Select Case Zs.Div.Text
+                                Select Case MeasurementForm.Div.Text
                                     Case "10"
-                                        XP0 = _plotBottom - (_pixelsPerUnit * _peakData(i)) + _pixelsPerDb * (Val(Zs.BiasC.Text) - Vs.Value) - Y(i)
+                                        XP0 = _plotBottom - (_pixelsPerUnit * _peakData(i)) + _pixelsPerDb * (Val(MeasurementForm.BiasC.Text) - Vs.Value) - Y(i)
                                     Case "2"
-                                        XP0 = (_plotBottom - (_pixelsPerUnit * _peakData(i)) + _pixelsPerDb * (Val(Zs.BiasC.Text) - Vs.Value) - Y(i)) * 5 - 280
+                                        XP0 = (_plotBottom - (_pixelsPerUnit * _peakData(i)) + _pixelsPerDb * (Val(MeasurementForm.BiasC.Text) - Vs.Value) - Y(i)) * 5 - 280
                                 End Select
                             Case "Off", "SG"
-                                Select Case Zs.Div.Text
+                                Select Case MeasurementForm.Div.Text
                                     Case "10"
-                                        XP0 = _plotBottom - (_pixelsPerUnit * _peakData(i)) + _pixelsPerDb * (Val(Zs.BiasC.Text) - Vs.Value - ENR) - Y(i)
+                                        XP0 = _plotBottom - (_pixelsPerUnit * _peakData(i)) + _pixelsPerDb * (Val(MeasurementForm.BiasC.Text) - Vs.Value - ENR) - Y(i)
                                     Case "2"
-                                        XP0 = (_plotBottom - (_pixelsPerUnit * _peakData(i)) + _pixelsPerDb * (Val(Zs.BiasC.Text) - Vs.Value - ENR + 1.5) - Y(i)) * 5 - 280
+                                        XP0 = (_plotBottom - (_pixelsPerUnit * _peakData(i)) + _pixelsPerDb * (Val(MeasurementForm.BiasC.Text) - Vs.Value - ENR + 1.5) - Y(i)) * 5 - 280
                                 End Select
                         End Select
 
                         ' Running average (n*old + new)/(n+1): n=3, old 200, new 220 gives 205.
                         ' nAve is reset only at LoopP, so a pass through F_Start = 2 keeps
                         ' averaging.
-                        If Zs.Av.Checked Then
+                        If MeasurementForm.Av.Checked Then
                             XP0 = (nAve * Myy(i) + XP0) / (nAve + 1)
                         End If
-                        Select Case Zs.Gmode.Text
+                        Select Case MeasurementForm.Gmode.Text
                             Case "Line"
-                                myBrush = New SolidBrush(Zs.Plot.BackColor)
+                                myBrush = New SolidBrush(MeasurementForm.Plot.BackColor)
                                 g.FillRectangle(myBrush, _plotLeft + (_pixelsPerXStep * i), XP0, _pixelsPerXStep, _plotBottom - XP0)
 
                             Case "Dot"
-                                myPen = New Pen(Zs.Plot.BackColor)
+                                myPen = New Pen(MeasurementForm.Plot.BackColor)
                                 If i > 0 Then
                                     g.DrawLine(myPen, _plotLeft + (_pixelsPerXStep * (i - 1)), Myy(i - 1), _plotLeft + (_pixelsPerXStep * i), XP0)
                                 End If
@@ -623,7 +624,7 @@ LoopP:
                         '-------------------------------------------------------------
                     Next i
                     '============================================================================================
-                    If Zs.Av.Checked Then
+                    If MeasurementForm.Av.Checked Then
                         nAve = nAve + 1
                     End If
 
@@ -655,17 +656,17 @@ LoopP:
                             End If
                         Loop While F_Pause.Checked
                     Else
-                        myBrush = New SolidBrush(Zs.Back.BackColor)
+                        myBrush = New SolidBrush(MeasurementForm.Back.BackColor)
                         g.FillRectangle(myBrush, _plotRight + 35, _plotTop + 200, 100, 40)
                         F_Single.Visible = False
                     End If
                     '------ ローカーソル電平の　自動調整 --------
-                    If Zs.AutoAdj.Checked And Val(Center.Text) Mod 1000 <> 0 Then
-                        If Mid(Zs.ActiveControl.Name, 1, 1) = "H" Then
-                            If Zs.Band.SelectedItem <> "Off" Then
+                    If MeasurementForm.AutoAdj.Checked And Val(Center.Text) Mod 1000 <> 0 Then
+                        If Mid(MeasurementForm.ActiveControl.Name, 1, 1) = "H" Then
+                            If MeasurementForm.Band.SelectedItem <> "Off" Then
                                 If Nab = 0 Then
-                                    Zs.ActiveControl.Text = Val(Zs.ActiveControl.Text) + CInt((Peak - _plotTop) / _pixelsPerDb) - 10
-                                    _calibrationTable(Zs.nBand, Zs.ActiveControl.TabIndex - 100) = Val(Zs.ActiveControl.Text)
+                                    MeasurementForm.ActiveControl.Text = Val(MeasurementForm.ActiveControl.Text) + CInt((Peak - _plotTop) / _pixelsPerDb) - 10
+                                    _calibrationTable(MeasurementForm.nBand, MeasurementForm.ActiveControl.TabIndex - 100) = Val(MeasurementForm.ActiveControl.Text)
                                     AdjCount = AdjCount + 1
                                 End If
                                 ' F_Start = 2 rebuilds the corrections from the changed table;
@@ -696,13 +697,13 @@ LoopP:
         Loop
 LA:
         '------CPUポートの指定------
-        kk = Zs.ComP.SelectedIndex
+        kk = MeasurementForm.ComP.SelectedIndex
         ' The port number is read from the 4th character on ('COM12' gives 12). Below 64 the next
         ' listed port is tried, wrapping to the first; landing on 64 or more goes back to index 0.
-        If Val(Mid(Zs.ComP.Text, 4)) < 64 Then
-            Zs.ComP.SelectedIndex = (Zs.ComP.SelectedIndex + 1) Mod Zs.ComP.Items.Count
-            If Val(Mid(Zs.ComP.Text, 4)) > 63 Then
-                Zs.ComP.SelectedIndex = 0
+        If Val(Mid(MeasurementForm.ComP.Text, 4)) < 64 Then
+            MeasurementForm.ComP.SelectedIndex = (MeasurementForm.ComP.SelectedIndex + 1) Mod MeasurementForm.ComP.Items.Count
+            If Val(Mid(MeasurementForm.ComP.Text, 4)) > 63 Then
+                MeasurementForm.ComP.SelectedIndex = 0
             End If
         End If
         Beep()
@@ -721,7 +722,7 @@ LA:
         Dim curdir As String = System.IO.Directory.GetCurrentDirectory()
         OpenFileDialog1.InitialDirectory = curdir
 
-        If Zs.SAVEs.Tag <> "Start" Then
+        If MeasurementForm.SAVEs.Tag <> "Start" Then
             OpenFileDialog1.Filter = "*.txt|*.txt"
             OpenFileDialog1.ShowDialog()
             _filePath = OpenFileDialog1.FileName
@@ -730,7 +731,7 @@ LA:
                 GoTo ER1
             End If
         End If
-        Zs.SAVEs.Tag = ""
+        MeasurementForm.SAVEs.Tag = ""
         '(RED) (GEREEN) (BLUE)
         Using MyReader1 As New Microsoft.VisualBasic.FileIO.TextFieldParser(_filePath)
             MyReader1.TextFieldType = FileIO.FieldType.FixedWidth
@@ -740,56 +741,56 @@ LA:
             Center.Text = Str(Val(l(0)) + Val(l(1)) / 1000)
             Span.Text = Str(Val(l(2)) + Val(l(3)) / 1000)
             SG.Text = Str(Val(l(4)) + Val(l(5)) / 1000)
-            Zs.CenterStep.Text = l(6)
+            MeasurementForm.CenterStep.Text = l(6)
             Vs.Value = Val(l(7))
             RBW.Text = l(8)
             Mode.Text = l(9)
-            Zs.ComP.Text = l(10)
-            Zs.dBunit.Text = l(11)
-            Zs.dBvalue.Text = l(12)
-            Zs.RBW30.Text = l(13)
-            Zs.RBW15.Text = l(14)
-            Zs.BiasC.Text = l(15)
+            MeasurementForm.ComP.Text = l(10)
+            MeasurementForm.dBunit.Text = l(11)
+            MeasurementForm.dBvalue.Text = l(12)
+            MeasurementForm.RBW30.Text = l(13)
+            MeasurementForm.RBW15.Text = l(14)
+            MeasurementForm.BiasC.Text = l(15)
             '------ @ Edisplay　のデータ＿　の設定 ------------
             l = MyReader1.ReadFields()
-            Zs.DispsizeX.Text = l(0)
-            Zs.DispsizeY.Text = l(1)
+            MeasurementForm.DispsizeX.Text = l(0)
+            MeasurementForm.DispsizeY.Text = l(1)
 
-            Zs.OffSet.Text = Str(Val(l(2)) + Val(l(3)) / 1000)
-            Zs.Pol.Text = l(4)
-            Zs.ENR.Text = l(5)
-            Zs.GAIN.Text = l(6)
-            Zs.Gmode.Text = l(7)
+            MeasurementForm.OffSet.Text = Str(Val(l(2)) + Val(l(3)) / 1000)
+            MeasurementForm.Pol.Text = l(4)
+            MeasurementForm.ENR.Text = l(5)
+            MeasurementForm.GAIN.Text = l(6)
+            MeasurementForm.Gmode.Text = l(7)
             '-------Line の設定値の読み込み---------
             hx = Microsoft.VisualBasic.Right("000000" + l(8), 6)
             r = CInt(Val("&h" + Mid(hx, 1, 2)))
             g = CInt(Val("&h" + Mid(hx, 3, 2)))
             b = CInt(Val("&h" + Mid(hx, 5, 2)))
-            Zs.Plot.BackColor = System.Drawing.ColorTranslator.FromWin32(RGB(b, g, r))
+            MeasurementForm.Plot.BackColor = System.Drawing.ColorTranslator.FromWin32(RGB(b, g, r))
             '
             hx = Microsoft.VisualBasic.Right("000000" + l(9), 6)
             r = CInt(Val("&h" + Mid(hx, 1, 2)))
             g = CInt(Val("&h" + Mid(hx, 3, 2)))
             b = CInt(Val("&h" + Mid(hx, 5, 2)))
-            Zs.Line.BackColor = System.Drawing.ColorTranslator.FromWin32(RGB(b, g, r))
+            MeasurementForm.Line.BackColor = System.Drawing.ColorTranslator.FromWin32(RGB(b, g, r))
             '
             hx = Microsoft.VisualBasic.Right("000000" + l(10), 6)
             r = CInt(Val("&h" + Mid(hx, 1, 2)))
             g = CInt(Val("&h" + Mid(hx, 3, 2)))
             b = CInt(Val("&h" + Mid(hx, 5, 2)))
-            Zs.Hold.BackColor = System.Drawing.ColorTranslator.FromWin32(RGB(b, g, r))
+            MeasurementForm.Hold.BackColor = System.Drawing.ColorTranslator.FromWin32(RGB(b, g, r))
             '
             hx = Microsoft.VisualBasic.Right("000000" + l(11), 6)
             r = CInt(Val("&h" + Mid(hx, 1, 2)))
             g = CInt(Val("&h" + Mid(hx, 3, 2)))
             b = CInt(Val("&h" + Mid(hx, 5, 2)))
-            Zs.Back.BackColor = System.Drawing.ColorTranslator.FromWin32(RGB(b, g, r))
-            Zs.Div.Text = l(12)
+            MeasurementForm.Back.BackColor = System.Drawing.ColorTranslator.FromWin32(RGB(b, g, r))
+            MeasurementForm.Div.Text = l(12)
             ' '0' means checked, matching SaveBase.
             If Val(l(13)) = 0 Then
-                Zs.Ic.Checked = True
+                MeasurementForm.Ic.Checked = True
             Else
-                Zs.Ic.Checked = False
+                MeasurementForm.Ic.Checked = False
             End If
             Me.Left = Val(l(14))
             Me.Top = Val(l(15))
@@ -832,16 +833,16 @@ ER1:
             l(3) = Str(1000 * Val(Span.Text) Mod 1000)
             l(4) = Str(CLng(1000 * Val(SG.Text)) \ 1000)
             l(5) = Str(1000 * Val(SG.Text) Mod 1000)
-            l(6) = Zs.CenterStep.Text
+            l(6) = MeasurementForm.CenterStep.Text
             l(7) = Str(Vs.Value)
             l(8) = RBW.Text
             l(9) = Mode.Text
-            l(10) = Zs.ComP.Text
-            l(11) = Zs.dBunit.Text
-            l(12) = Zs.dBvalue.Text
-            l(13) = Zs.RBW30.Text
-            l(14) = Zs.RBW15.Text
-            l(15) = Zs.BiasC.Text
+            l(10) = MeasurementForm.ComP.Text
+            l(11) = MeasurementForm.dBunit.Text
+            l(12) = MeasurementForm.dBvalue.Text
+            l(13) = MeasurementForm.RBW30.Text
+            l(14) = MeasurementForm.RBW15.Text
+            l(15) = MeasurementForm.BiasC.Text
             ' The '.' fills the 1-character 17th field.
             l(16) = "." + vbCr
             FS = ""
@@ -855,22 +856,22 @@ ER1:
             MyStream.WriteLine(FS + l(16))
 
             '------ @ Edisplay　のデータ　の設定 ------------
-            l(0) = Zs.DispsizeX.Text
-            l(1) = Zs.DispsizeY.Text
-            l(2) = Str(CLng(1000 * Val(Zs.OffSet.Text)) \ 1000)
-            l(3) = Str(1000 * Val(Zs.OffSet.Text) Mod 1000)
-            l(4) = Zs.Pol.Text
-            l(5) = Zs.ENR.Text
-            l(6) = Zs.GAIN.Text
-            l(7) = Zs.Gmode.Text
+            l(0) = MeasurementForm.DispsizeX.Text
+            l(1) = MeasurementForm.DispsizeY.Text
+            l(2) = Str(CLng(1000 * Val(MeasurementForm.OffSet.Text)) \ 1000)
+            l(3) = Str(1000 * Val(MeasurementForm.OffSet.Text) Mod 1000)
+            l(4) = MeasurementForm.Pol.Text
+            l(5) = MeasurementForm.ENR.Text
+            l(6) = MeasurementForm.GAIN.Text
+            l(7) = MeasurementForm.Gmode.Text
             '-------Line の設定値の読み込み---------
-            l(8) = Hex(System.Drawing.ColorTranslator.ToWin32(Zs.Plot.BackColor))
-            l(9) = Hex(System.Drawing.ColorTranslator.ToWin32(Zs.Line.BackColor))
-            l(10) = Hex(System.Drawing.ColorTranslator.ToWin32(Zs.Hold.BackColor))
-            l(11) = Hex(System.Drawing.ColorTranslator.ToWin32(Zs.Back.BackColor))
+            l(8) = Hex(System.Drawing.ColorTranslator.ToWin32(MeasurementForm.Plot.BackColor))
+            l(9) = Hex(System.Drawing.ColorTranslator.ToWin32(MeasurementForm.Line.BackColor))
+            l(10) = Hex(System.Drawing.ColorTranslator.ToWin32(MeasurementForm.Hold.BackColor))
+            l(11) = Hex(System.Drawing.ColorTranslator.ToWin32(MeasurementForm.Back.BackColor))
 
-            l(12) = Zs.Div.Text
-            If Zs.Ic.Checked Then
+            l(12) = MeasurementForm.Div.Text
+            If MeasurementForm.Ic.Checked Then
                 l(13) = "0"
             Else
                 l(13) = "1"
@@ -913,7 +914,7 @@ ER2:
                 End
 
             Case "SettingToolStripMenuItem"
-                Zs.Visible = True
+                MeasurementForm.Visible = True
 
         End Select
     End Sub
@@ -952,7 +953,7 @@ ER2:
             Case Keys.Up
                 Select Case Me.ActiveControl.Name
                     Case "Center"
-                        Center.Text = Format$(Val(Center.Text) + Val(Zs.CenterStep.Text), "####0.###")
+                        Center.Text = Format$(Val(Center.Text) + Val(MeasurementForm.CenterStep.Text), "####0.###")
                         F_Flat.Checked = False
                         F_Hold.Checked = False
                         If Val(Center.Text) > Fmax Then Center.Text = Fmax.ToString
@@ -992,7 +993,7 @@ ER2:
             Case Keys.Down
                 Select Case Me.ActiveControl.Name
                     Case "Center"
-                        Center.Text = Format$(Val(Center.Text) - Val(Zs.CenterStep.Text), "####0.###")
+                        Center.Text = Format$(Val(Center.Text) - Val(MeasurementForm.CenterStep.Text), "####0.###")
                         F_Flat.Checked = False
                         F_Hold.Checked = False
                     Case "Span"
@@ -1030,7 +1031,7 @@ ER2:
                     Case "Center"
                         F_Flat.Checked = False
                         F_Hold.Checked = False
-                        Center.Text = Format$(Val(Center.Text) + 10 * Val(Zs.CenterStep.Text), "####0.###")
+                        Center.Text = Format$(Val(Center.Text) + 10 * Val(MeasurementForm.CenterStep.Text), "####0.###")
                     Case "SG"
                         SG.Text = Str(Val(SG.Text) + 10)
                 End Select
@@ -1039,7 +1040,7 @@ ER2:
                     Case "Center"
                         F_Flat.Checked = False
                         F_Hold.Checked = False
-                        Center.Text = Format$(Val(Center.Text) - 10 * Val(Zs.CenterStep.Text), "####0.###")
+                        Center.Text = Format$(Val(Center.Text) - 10 * Val(MeasurementForm.CenterStep.Text), "####0.###")
                     Case "SG"
                         SG.Text = Str(Val(SG.Text) - 10)
                 End Select
@@ -1189,27 +1190,27 @@ ER2:
         _mouseX = Me.PointToClient(MousePosition).X
         _mouseY = Me.PointToClient(MousePosition).Y
         If ((_mouseX >= _plotLeft) And (_mouseX <= _plotRight)) And ((_mouseY <= _plotBottom) And (_mouseY >= _plotTop)) Then
-            Select Case Zs.Pol.Text
+            Select Case MeasurementForm.Pol.Text
                 Case "Off"
                     ' Snaps down to the device step: 487.3456 with step 1000 gives 4873456 \ 1000
                     ' x 1000, which displays as 487.3.
                     fc = ((_startFrequency + ((_mouseX - _plotLeft) * Val(Span.Text) / (_plotRight - _plotLeft))) * 10000) \ _frequencyStep * _frequencyStep
                 Case "+"
-                    fc = ((_startFrequency + Val(Zs.OffSet.Text) + ((_mouseX - _plotLeft) * Val(Span.Text)) / (_plotRight - _plotLeft)) * 10000) \ _frequencyStep * _frequencyStep
+                    fc = ((_startFrequency + Val(MeasurementForm.OffSet.Text) + ((_mouseX - _plotLeft) * Val(Span.Text)) / (_plotRight - _plotLeft)) * 10000) \ _frequencyStep * _frequencyStep
                 Case "-"
                     ' '-' reads the axis from the right, matching the reversed labels.
-                    fc = ((_startFrequency + Val(Zs.OffSet.Text) + ((_plotRight - _mouseX) * Val(Span.Text)) / (_plotRight - _plotLeft)) * 10000) \ _frequencyStep * _frequencyStep
+                    fc = ((_startFrequency + Val(MeasurementForm.OffSet.Text) + ((_plotRight - _mouseX) * Val(Span.Text)) / (_plotRight - _plotLeft)) * 10000) \ _frequencyStep * _frequencyStep
             End Select
             zm0 = Format$(fc / 10000, "###0.###") + "MHz"
             ' With Flat the reference term changes sign; on the 2 dB scale it is also scaled to
             ' -0.2.
             If F_Flat.Checked Then fdsp = -1 Else fdsp = 1
-            Select Case Zs.Div.Text
+            Select Case MeasurementForm.Div.Text
                 Case "10"
-                    ft = ((Myy((_mouseX - _plotLeft) / _pixelsPerXStep) - _plotTop) / _pixelsPerDb) + (fdsp * (Vs.Value - Val(Zs.dBvalue.Text)))
+                    ft = ((Myy((_mouseX - _plotLeft) / _pixelsPerXStep) - _plotTop) / _pixelsPerDb) + (fdsp * (Vs.Value - Val(MeasurementForm.dBvalue.Text)))
                 Case "2"
                     If fdsp = -1 Then fdsp = -0.2
-                    ft = ((Myy((_mouseX - _plotLeft) / _pixelsPerXStep) - _plotTop) / _pixelsPerDb / 5) + (fdsp * (Vs.Value - Val(Zs.dBvalue.Text)))
+                    ft = ((Myy((_mouseX - _plotLeft) / _pixelsPerXStep) - _plotTop) / _pixelsPerDb / 5) + (fdsp * (Vs.Value - Val(MeasurementForm.dBvalue.Text)))
             End Select
             If Mode.Text = "NF" Then
                 ' NF uses only the distance below the top on the 2 dB scale, ignoring Vs and
