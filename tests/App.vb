@@ -1,0 +1,120 @@
+Imports System.Reflection
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' The program as its start joins it: My.MyApplication.Main on a UI thread of its own, with the
+''' analyzer stand-in on /dev/ttyUSB0 and a silent port beside it. SpectrumForm_Load never returns,
+''' so the one instance serves every test; its DoEvents lets Control.Invoke in. The forms' default
+''' instances are per thread, so they are reached on that thread.
+''' </summary>
+Public Module App
+    Public Const SilentPort As String = "/dev/ttyUSB9"
+    Private _main As SpectrumForm, _settings As MeasurementForm
+
+    Public ReadOnly Property Main As SpectrumForm
+        Get
+            SyncLock GetType(App)
+                If _main Is Nothing Then Start()
+            End SyncLock
+            Return _main
+        End Get
+    End Property
+
+    Public ReadOnly Property Settings As MeasurementForm
+        Get
+            Return If(Main Is Nothing, Nothing, _settings)
+        End Get
+    End Property
+
+    Private Sub Start()
+        Dim silent = Process.Start(New ProcessStartInfo("socat", "pty,link=" & SilentPort & ",raw,echo=0 SYSTEM:""sleep 3600""") With {.UseShellExecute = False})
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not silent.HasExited Then silent.Kill()
+        Until(Function() IO.File.Exists(SilentPort), "the silent port")
+        Dim uiThread As New Thread(Sub() Global.NoiseFigureMeter.My.MyApplication.Main(New String() {}))
+        uiThread.SetApartmentState(ApartmentState.STA)
+        uiThread.IsBackground = True
+        uiThread.Start()
+        Until(Function() Application.OpenForms.OfType(Of SpectrumForm).Any(Function(f) f.IsHandleCreated), "the main window")
+        _main = Application.OpenForms.OfType(Of SpectrumForm).First()
+        _settings = UI(Function() Global.NoiseFigureMeter.My.MyProject.Forms.MeasurementForm)
+    End Sub
+
+    ''' <summary>
+    ''' Runs on the UI thread. Mono's Invoke runs on the caller's thread, BeginInvoke posts.
+    ''' </summary>
+    Public Sub UI(ByVal action As Action)
+        Main.EndInvoke(Main.BeginInvoke(action))
+    End Sub
+
+    Public Function UI(Of T)(ByVal f As Func(Of T)) As T
+        Return Main.EndInvoke(Main.BeginInvoke(f))
+    End Function
+
+    Public Sub Until(ByVal condition As Func(Of Boolean), ByVal what As String, Optional ByVal seconds As Integer = 30)
+        Dim limit = DateTime.Now.AddSeconds(seconds)
+        Do Until condition()
+            If DateTime.Now > limit Then Throw New TimeoutException("waited for " & what)
+            Thread.Sleep(50)
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Waits for n sweeps to end; the last of them ran whole after the call. An end is the last
+    ''' point's peak written again after it was marked.
+    ''' </summary>
+    Public Sub Sweeps(Optional ByVal n As Integer = 2)
+        For k = 1 To n
+            UI(Sub() Main._peakData(499) = -1)
+            Until(Function() UI(Function() Main._peakData(499)) <> -1, "a sweep")
+        Next k
+    End Sub
+
+    ''' <summary>
+    ''' The y of each plotted point of the last sweep.
+    ''' </summary>
+    Public Function Trace() As Integer()
+        Return UI(Function() CType(GetType(SpectrumForm).GetField("Myy", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Main), Integer()).Clone())
+    End Function
+
+    ''' <summary>
+    ''' Raises a control's protected event method, as a user's key or click does.
+    ''' </summary>
+    Public Sub Raise(ByVal target As Control, ByVal method As String, ByVal args As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, New Type() {args.GetType()}, Nothing).Invoke(target, New Object() {args})
+    End Sub
+
+    Public Sub Press(ByVal form As Form, ByVal box As Control, ByVal key As Keys)
+        UI(Sub()
+               form.ActiveControl = box
+               Raise(form, "OnKeyDown", New KeyEventArgs(key))
+           End Sub)
+    End Sub
+
+    Public Sub Click(ByVal target As Control)
+        UI(Sub() Raise(target, "OnClick", EventArgs.Empty))
+    End Sub
+
+    ''' <summary>
+    ''' Puts the program back to the state gigast.txt gives, and waits for a sweep of it.
+    ''' </summary>
+    Public Sub Reset()
+        UI(Sub()
+               Main.F_Pause.Checked = False
+               Main.F_sweep.Checked = False
+               Main.Mode.SelectedItem = "Off"
+               Main.Center.Text = "500"
+               Main.Span.Text = "50"
+               Main.SG.Text = "1500"
+               Main.Vs.Value = 0
+               Settings.Div.SelectedItem = "10"
+               Settings.Gmode.SelectedItem = "Line"
+               Settings.Pol.SelectedItem = "Off"
+               Settings.Av.Checked = False
+               Settings.Ic.Checked = False
+               Main.F_Start = 1
+           End Sub)
+        Sweeps()
+    End Sub
+End Module
