@@ -158,7 +158,7 @@ LoopP:
                 ' span*10000/500: span 50 gives step 1000.
                 If Val(Span.Text) > 500 Then
                     Span.Text = Str((CLng(Val(Span.Text)) \ 500) * 500)
-                    mK = CLng(Val(Span.Text)) \ 500 * 500
+                    mK = (CLng(Val(Span.Text)) \ 500) * 500
                     _frequencyStep = 10000
                     RBW.Text = "180"
                 Else
@@ -538,6 +538,7 @@ LoopP:
                                         If _peakData(i) < Y0 Then _peakData(i) = Y0
 
                                     Case "Off", "TG", "SG"
+                                        If MeasurementForm.Ic.Checked = False Then Nab = 1
                                         Select Case Nab
                                             Case 0
                                                 avA(Fx) = buf(fdat - 1) + buf(fdat) * 256
@@ -552,8 +553,7 @@ LoopP:
                                         End If
                                         ' With Ic unchecked, Nab stays 1 after the sweep, so every
                                         ' later frame goes out with bit 3 set and only avB is
-                                        ' plotted; the first reading of each sweep still lands in
-                                        ' avA.
+                                        ' stored and plotted.
                                         If MeasurementForm.Ic.Checked = False Then
                                             Nab = 1
                                             Y0 = avB(Fx)
@@ -1194,12 +1194,12 @@ ER2:
                 Case "Off"
                     ' Snaps down to the device step: 487.3456 with step 1000 gives 4873456 \ 1000
                     ' x 1000, which displays as 487.3.
-                    fc = ((_startFrequency + ((_mouseX - _plotLeft) * Val(Span.Text) / (_plotRight - _plotLeft))) * 10000) \ _frequencyStep * _frequencyStep
+                    fc = (((_startFrequency + ((_mouseX - _plotLeft) * Val(Span.Text) / (_plotRight - _plotLeft))) * 10000) \ _frequencyStep) * _frequencyStep
                 Case "+"
-                    fc = ((_startFrequency + Val(MeasurementForm.OffSet.Text) + ((_mouseX - _plotLeft) * Val(Span.Text)) / (_plotRight - _plotLeft)) * 10000) \ _frequencyStep * _frequencyStep
+                    fc = (((_startFrequency + Val(MeasurementForm.OffSet.Text) + ((_mouseX - _plotLeft) * Val(Span.Text)) / (_plotRight - _plotLeft)) * 10000) \ _frequencyStep) * _frequencyStep
                 Case "-"
                     ' '-' reads the axis from the right, matching the reversed labels.
-                    fc = ((_startFrequency + Val(MeasurementForm.OffSet.Text) + ((_plotRight - _mouseX) * Val(Span.Text)) / (_plotRight - _plotLeft)) * 10000) \ _frequencyStep * _frequencyStep
+                    fc = (((_startFrequency + Val(MeasurementForm.OffSet.Text) + ((_plotRight - _mouseX) * Val(Span.Text)) / (_plotRight - _plotLeft)) * 10000) \ _frequencyStep) * _frequencyStep
             End Select
             zm0 = Format$(fc / 10000, "###0.###") + "MHz"
             ' With Flat the reference term changes sign; on the 2 dB scale it is also scaled to

@@ -97,6 +97,27 @@ Public Module App
     End Sub
 
     ''' <summary>
+    ''' Answers the modal dialog the program shows, as a user would: does the choice on it, if
+    ''' any, then presses its accept or OK button.
+    ''' </summary>
+    Public Sub Answer(Optional ByVal choose As Action(Of Form) = Nothing)
+        Until(Function() UI(Function() Application.OpenForms.Cast(Of Form).Any(Function(f) f.Modal)), "a dialog")
+        UI(Sub()
+               Dim dialog = Application.OpenForms.Cast(Of Form).First(Function(f) f.Modal)
+               If choose IsNot Nothing Then choose(dialog)
+               Dim accept = If(dialog.AcceptButton, dialog.Controls.OfType(Of Button).First(Function(b) b.Text = "OK"))
+               accept.PerformClick()
+           End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Answers a file dialog with a file name typed into its name box, which has focus.
+    ''' </summary>
+    Public Sub Answer(ByVal file As String)
+        Answer(Sub(dialog) dialog.ActiveControl.Text = file)
+    End Sub
+
+    ''' <summary>
     ''' Puts the program back to the state gigast.txt gives, and waits for a sweep of it.
     ''' </summary>
     Public Sub Reset()
@@ -113,6 +134,9 @@ Public Module App
                Settings.Pol.SelectedItem = "Off"
                Settings.Av.Checked = False
                Settings.Ic.Checked = False
+               Settings.CenterStep.Text = "10"
+               Settings.Plot.BackColor = Color.Blue
+               Settings.Visible = False
                Main.F_Start = 1
            End Sub)
         Sweeps()
