@@ -97,6 +97,13 @@ Public Module App
     End Sub
 
     ''' <summary>
+    ''' A click whose handler shows a modal dialog: it is posted, not waited for.
+    ''' </summary>
+    Public Sub ClickOpening(ByVal target As Control)
+        Main.BeginInvoke(New Action(Sub() Raise(target, "OnClick", EventArgs.Empty)))
+    End Sub
+
+    ''' <summary>
     ''' Answers the modal dialog the program shows, as a user would: does the choice on it, if
     ''' any, then presses its accept or OK button.
     ''' </summary>
@@ -125,6 +132,7 @@ Public Module App
                Main.F_Pause.Checked = False
                Main.F_sweep.Checked = False
                Main.Mode.SelectedItem = "Off"
+               Main.RBW.SelectedItem = "180"
                Main.Center.Text = "500"
                Main.Span.Text = "50"
                Main.SG.Text = "1500"

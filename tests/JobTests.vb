@@ -170,4 +170,123 @@ Public Class JobTests
         Until(Function() UI(Function() Main.Center.Text) = " 500", "the loaded centre")
         IO.File.Delete(file)
     End Sub
+
+    <Fact>
+    Public Sub SettingsWindowAppliesSavesAndHides()
+        UI(Sub() Main.SettingToolStripMenuItem.PerformClick())
+        Assert.True(UI(Function() Settings.Visible))
+        UI(Sub() Settings.CenterStep.Text = "1")
+        Press(Main, Main.Center, Keys.Up)
+        Assert.Equal("501", UI(Function() Main.Center.Text))
+        Dim before = Trace()(100)
+        UI(Sub() Main.RBW.SelectedItem = "30")
+        Sweeps()
+        Assert.InRange(before - Trace()(100), 13, 16)
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".txt")
+        Click(Settings.SAVEs)
+        Answer(file)
+        Until(Function() IO.File.Exists(file) AndAlso IO.File.ReadAllLines(file).Length = 46, "the saved file")
+        Assert.StartsWith("501   0     50    0     1500  0     1     0     30    ", IO.File.ReadAllLines(file)(0))
+        IO.File.Delete(file)
+        Click(Settings.EXITs)
+        Assert.False(UI(Function() Settings.Visible))
+    End Sub
+
+    <Fact>
+    Public Sub CalibrationTableEditsAndCentresOnTheRow()
+        UI(Sub() Main.SettingToolStripMenuItem.PerformClick())
+        UI(Sub() Settings.Band.SelectedItem = " 4-5")
+        Assert.Equal(" 4001", UI(Function() Settings.HT0.Text))
+        Assert.Equal(" 4001", UI(Function() Main.Center.Text))
+        Assert.Equal("1", UI(Function() Main.Span.Text))
+        Press(Settings, Settings.H0, Keys.PageUp)
+        Press(Settings, Settings.H0, Keys.Enter)
+        Press(Settings, Settings.H1, Keys.Down)
+        Assert.Equal(10, UI(Function() Main._calibrationTable(4, 0)))
+        Assert.Equal(-1, UI(Function() Main._calibrationTable(4, 1)))
+        Assert.Equal(" 4100", UI(Function() Main.Center.Text))
+        Sweeps()
+        Assert.Equal(4099.5F, UI(Function() Main._startFrequency))
+        UI(Sub()
+               Array.Clear(Main._calibrationTable, 0, Main._calibrationTable.Length)
+               Settings.Band.SelectedItem = "Off"
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PlotColourFromTheColourDialog()
+        Dim chosen As Color
+        ClickOpening(Settings.Plot)
+        Answer(Sub(dialog)
+                   Dim swatches = dialog.Controls.Cast(Of Control).First(Function(c) c.GetType().Name = "BaseColorControl").Controls.Cast(Of Control)
+                   Dim colour = Function(c As Control) CType(c.GetType().GetField("internalcolor", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(c), Color)
+                   Dim swatch = swatches.First(Function(c) c.GetType().Name = "SmallColorControl" AndAlso colour(c).R > 200 AndAlso colour(c).G < 100 AndAlso colour(c).B < 100)
+                   chosen = colour(swatch)
+                   Raise(swatch, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+                   Raise(swatch, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+                   Raise(swatch, "OnClick", EventArgs.Empty)
+               End Sub)
+        Until(Function() UI(Function() Settings.Plot.BackColor) = chosen, "the chosen colour")
+        Sweeps()
+        Dim y = Trace()
+        Using shot As New Bitmap(1, 1), g = Graphics.FromImage(shot)
+            g.CopyFromScreen(UI(Function() Main.PointToScreen(New Point(Main._plotLeft + 103, y(103) + 5))), Point.Empty, shot.Size)
+            Assert.Equal(chosen.ToArgb(), shot.GetPixel(0, 0).ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AverageAndImageCancel()
+        Dim y = Trace()
+        Assert.True(y(36) < y(100) - 100, "the image at 478.6 MHz")
+        Click(Settings.Ic)
+        Assert.True(UI(Function() Settings.Ic.Checked))
+        Sweeps(3)
+        Assert.InRange(Trace()(36), y(100) - 3, y(100) + 3)
+        Click(Settings.Ic)
+        Assert.False(UI(Function() Settings.Ic.Checked))
+        Sweeps()
+        Click(Settings.Av)
+        Assert.True(UI(Function() Settings.Av.Checked))
+        Sweeps(3)
+        UI(Sub() Main.Vs.Value = 10)
+        Sweeps()
+        Assert.InRange(y(100) - Trace()(100), 5, 30)
+        Click(Settings.Av)
+        Assert.False(UI(Function() Settings.Av.Checked))
+    End Sub
+
+    <Fact>
+    Public Sub FailingOrSilentPortMovesToTheNextListed()
+        For Each port In {"COM9", SilentPort}
+            UI(Sub() Settings.ComP.Text = port)
+            Press(Main, Main.Center, Keys.Enter)
+            Until(Function() UI(Function() Main.Sr.PortName) = "/dev/ttyUSB0" And Settings.ComP.Text = "/dev/ttyUSB0", "the failover from " & port)
+            Sweeps()
+            Assert.Equal(250, PeakAt(Trace()))
+        Next port
+    End Sub
+
+    <Fact>
+    Public Sub ExitFromTheMenuEndsTheProgram()
+        Click(Main.F_Pause)
+        Until(Function() UI(Function() Main.F_Single.Visible), "the pause")
+        Dim folder = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
+        Dim lines = IO.File.ReadAllLines("gigast.txt")
+        lines(1) = lines(1).Substring(0, 84) & "700   0     ."
+        IO.File.WriteAllLines(IO.Path.Combine(folder, "gigast.txt"), lines)
+        Dim child = Process.Start(New ProcessStartInfo("mono", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "NoiseFigureMeter.exe")) With {.WorkingDirectory = folder, .UseShellExecute = False})
+        Try
+            Dim limit = DateTime.Now.AddSeconds(30)
+            Do Until child.HasExited Or DateTime.Now > limit
+                Process.Start("xdotool", "mousemove 850 14 click 1").WaitForExit()
+                child.WaitForExit(1000)
+            Loop
+            Assert.True(child.HasExited, "Exit ends the program")
+            Assert.Equal(0, child.ExitCode)
+        Finally
+            If Not child.HasExited Then child.Kill()
+            IO.Directory.Delete(folder, True)
+        End Try
+    End Sub
 End Class
