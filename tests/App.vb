@@ -42,14 +42,20 @@ Public Module App
     End Sub
 
     ''' <summary>
-    ''' Runs on the UI thread. Mono's Invoke runs on the caller's thread, BeginInvoke posts.
+    ''' Runs on the UI thread, which takes it in at its next DoEvents. Mono's Invoke runs on the
+    ''' caller's thread, BeginInvoke posts.
     ''' </summary>
     Public Sub UI(ByVal action As Action)
-        Main.EndInvoke(Main.BeginInvoke(action))
+        UI(Function()
+               action()
+               Return True
+           End Function)
     End Sub
 
     Public Function UI(Of T)(ByVal f As Func(Of T)) As T
-        Return Main.EndInvoke(Main.BeginInvoke(f))
+        Dim pending = Main.BeginInvoke(f)
+        If Not pending.AsyncWaitHandle.WaitOne(30000) Then Throw New TimeoutException("the UI thread does not answer")
+        Return Main.EndInvoke(pending)
     End Function
 
     Public Sub Until(ByVal condition As Func(Of Boolean), ByVal what As String, Optional ByVal seconds As Integer = 30)
@@ -142,6 +148,8 @@ Public Module App
                Settings.Pol.SelectedItem = "Off"
                Settings.Av.Checked = False
                Settings.Ic.Checked = False
+               Settings.Ic.Tag = 0
+               Settings.Av.Tag = 0
                Settings.CenterStep.Text = "10"
                Settings.Plot.BackColor = Color.Blue
                Settings.Visible = False
