@@ -151,6 +151,8 @@ Public Module App
                Settings.Ic.Tag = 0
                Settings.Av.Tag = 0
                Settings.CenterStep.Text = "10"
+               Settings.dBunit.Text = "dBm"
+               Settings.OffSet.Text = "1000"
                Settings.Plot.BackColor = Color.Blue
                Settings.Visible = False
                Main.F_Start = 1
