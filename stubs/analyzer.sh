@@ -7,7 +7,9 @@ here=$(cd "$(dirname "$0")" && pwd)
 dotnet build "$here/AnalyzerStandIn.vbproj" -o "$here/bin" -nologo -v q
 gcc -shared -fPIC -O2 -o "$here/bin/serialshim.so" "$here/serialshim.c" -ldl
 if [ -f "$here/bin/socat.pid" ]; then kill "$(cat "$here/bin/socat.pid")" 2>/dev/null || true; fi
-while [ -e /dev/ttyUSB0 ]; do sleep 0.1; done
+for i in $(seq 50); do [ -e /dev/ttyUSB0 ] && sleep 0.1; done
+if [ -e /dev/ttyUSB0 ]; then echo "/dev/ttyUSB0 is held by another stand-in" >&2; exit 1; fi
 socat pty,link=/dev/ttyUSB0,raw,echo=0,ignoreeof EXEC:"mono $here/bin/AnalyzerStandIn.exe${1:+ $1}" </dev/null >/dev/null 2>&1 &
 echo $! > "$here/bin/socat.pid"
-while [ ! -e /dev/ttyUSB0 ]; do sleep 0.1; done
+for i in $(seq 100); do [ -e /dev/ttyUSB0 ] || sleep 0.1; done
+[ -e /dev/ttyUSB0 ]
