@@ -50,7 +50,7 @@ Public Class SpectrumForm
         ' errors in LoadBase or SaveBase. LA moves to the next COM port and resumes at LoopP.
         On Error GoTo LA
         '-----初期値の設定------
-        Me.Hide()
+        Me.Hide() ' Under Mono, Show does nothing while Load runs unless the form is hidden first.
         Me.Show()
         MeasurementForm.Show()
         ' 'Start' makes LoadBase read gigast.txt without a dialog; LoadBase clears the Tag

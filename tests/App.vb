@@ -29,8 +29,8 @@ Public Module App
     End Property
 
     Private Sub Start()
-        Dim silent = Process.Start(New ProcessStartInfo("socat", "pty,link=" & SilentPort & ",raw,echo=0 SYSTEM:""sleep 3600""") With {.UseShellExecute = False})
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not silent.HasExited Then silent.Kill()
+        ' Nothing is written to its standard input, which closes with this process and ends it.
+        Process.Start(New ProcessStartInfo("socat", "pty,link=" & SilentPort & ",raw,echo=0 STDIO") With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True})
         Until(Function() IO.File.Exists(SilentPort), "the silent port")
         Dim uiThread As New Thread(Sub() Global.NoiseFigureMeter.My.MyApplication.Main(New String() {}))
         uiThread.SetApartmentState(ApartmentState.STA)
@@ -129,6 +129,16 @@ Public Module App
     Public Sub Answer(ByVal file As String)
         Answer(Sub(dialog) dialog.ActiveControl.Text = file)
     End Sub
+
+    ''' <summary>
+    ''' Answers the save dialog that a click brought up with a new file, and waits for the file.
+    ''' </summary>
+    Public Function SavedFile() As String
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".txt")
+        Answer(file)
+        Until(Function() IO.File.Exists(file) AndAlso IO.File.ReadAllLines(file).Length = 46, "the saved file")
+        Return file
+    End Function
 
     ''' <summary>
     ''' Puts the program back to the state gigast.txt gives, and waits for a sweep of it.

@@ -157,10 +157,8 @@ Public Class JobTests
 
     <Fact>
     Public Sub SaveAndLoadFromTheFileMenu()
-        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".txt")
         UI(Sub() Main.SaveToolStripMenuItem.PerformClick())
-        Answer(file)
-        Until(Function() IO.File.Exists(file) AndAlso IO.File.ReadAllLines(file).Length = 46, "the saved file")
+        Dim file = SavedFile()
         Dim lines = IO.File.ReadAllLines(file)
         Assert.StartsWith("500   0     50    0     1500  0     10    0     180   Off   /dev/tdBm", lines(0))
         Assert.Equal("5D2   ", lines(14 + 250 \ 16).Substring(6 * (250 Mod 16), 6))
@@ -182,10 +180,8 @@ Public Class JobTests
         UI(Sub() Main.RBW.SelectedItem = "30")
         Sweeps()
         Assert.InRange(before - Trace()(100), 13, 16)
-        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".txt")
         Click(Settings.SAVEs)
-        Answer(file)
-        Until(Function() IO.File.Exists(file) AndAlso IO.File.ReadAllLines(file).Length = 46, "the saved file")
+        Dim file = SavedFile()
         Assert.StartsWith("501   0     50    0     1500  0     1     0     30    ", IO.File.ReadAllLines(file)(0))
         IO.File.Delete(file)
         Click(Settings.EXITs)

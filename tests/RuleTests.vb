@@ -102,7 +102,6 @@ Public Class RuleTests
 
     <Fact>
     Public Sub SaveThenLoadGivesTheSettingsBack()
-        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".txt")
         Dim colour = Color.FromArgb(18, 52, 86)
         UI(Sub()
                Main.Center.Text = "500.25"
@@ -113,8 +112,7 @@ Public Class RuleTests
            End Sub)
         Click(Settings.Ic)
         UI(Sub() Main.SaveToolStripMenuItem.PerformClick())
-        Answer(file)
-        Until(Function() IO.File.Exists(file) AndAlso IO.File.ReadAllLines(file).Length = 46, "the saved file")
+        Dim file = SavedFile()
         UI(Sub()
                Main.Center.Text = "600"
                Main.SG.Text = "1000"
