@@ -1,5 +1,3 @@
-Imports System.Threading
-
 ''' <summary>
 ''' One short test for each job in JOBS.md, through the running program.
 ''' </summary>
