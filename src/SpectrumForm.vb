@@ -555,7 +555,6 @@ LoopP:
                                         ' later frame goes out with bit 3 set and only avB is
                                         ' stored and plotted.
                                         If MeasurementForm.Ic.Checked = False Then
-                                            Nab = 1
                                             Y0 = avB(Fx)
                                         End If
                                         If _peakData(i) < Y0 Then _peakData(i) = Y0
