@@ -95,6 +95,23 @@ Public Module App
            End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A click on the plot: the handler reads where the pointer is.
+    ''' </summary>
+    Public Sub MouseDown(ByVal button As MouseButtons, ByVal x As Integer)
+        UI(Sub()
+               Cursor.Position = Main.PointToScreen(New Point(x, 170))
+               Raise(Main, "OnMouseDown", New MouseEventArgs(button, 1, x, 170, 0))
+           End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The index of the highest plotted point.
+    ''' </summary>
+    Public Function PeakAt(ByVal y As Integer()) As Integer
+        Return Array.IndexOf(y, y.Take(500).Min())
+    End Function
+
     Public Sub Click(ByVal target As Control)
         UI(Sub() Raise(target, "OnClick", EventArgs.Empty))
     End Sub

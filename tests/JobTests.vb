@@ -6,13 +6,6 @@ Public Class JobTests
         Reset()
     End Sub
 
-    ''' <summary>
-    ''' The index of the highest plotted point.
-    ''' </summary>
-    Private Shared Function PeakAt(ByVal y As Integer()) As Integer
-        Return Array.IndexOf(y, y.Take(500).Min())
-    End Function
-
     <Fact>
     Public Sub StartSweepsAndPlotsTheCarrier()
         Dim y = Trace()
@@ -107,16 +100,6 @@ Public Class JobTests
         y = Trace()
         MouseDown(MouseButtons.Right, x)
         Assert.Equal(CInt((y(250) - 70) / 4.8), UI(Function() Main.Vs.Value))
-    End Sub
-
-    ''' <summary>
-    ''' A click on the plot: the handler reads where the pointer is.
-    ''' </summary>
-    Private Shared Sub MouseDown(ByVal button As MouseButtons, ByVal x As Integer)
-        UI(Sub()
-               Cursor.Position = Main.PointToScreen(New Point(x, 170))
-               Raise(Main, "OnMouseDown", New MouseEventArgs(button, 1, x, 170, 0))
-           End Sub)
     End Sub
 
     <Fact>

@@ -33,7 +33,7 @@ Public Class RuleTests
         Assert.Equal(" 1000", UI(Function() Main.Span.Text))
         Dim y = Trace()
         ' Point 250 takes the readings at 500 and 501 MHz.
-        Assert.Equal(250, Array.IndexOf(y, y.Take(500).Min()))
+        Assert.Equal(250, PeakAt(y))
         Assert.True(y(250) < y(100) - 100, "the carrier")
     End Sub
 
@@ -49,10 +49,7 @@ Public Class RuleTests
         UI(Sub() Main.Span.Text = "200")
         Assert.Equal("0", Typed(Main.Center, "0", Keys.Enter))
         Sweeps()
-        UI(Sub()
-               Cursor.Position = Main.PointToScreen(New Point(Main._plotLeft, 170))
-               Raise(Main, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, Main._plotLeft, 170, 0))
-           End Sub)
+        MouseDown(MouseButtons.Left, UI(Function() Main._plotLeft))
         Assert.Equal("0", UI(Function() Main.Center.Text))
     End Sub
 
