@@ -252,17 +252,26 @@ Public Class JobTests
         Dim lines = IO.File.ReadAllLines("gigast.txt")
         lines(1) = lines(1).Substring(0, 84) & "700   0     ."
         IO.File.WriteAllLines(IO.Path.Combine(folder, "gigast.txt"), lines)
-        Dim child = Process.Start(New ProcessStartInfo("mono", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "NoiseFigureMeter.exe")) With {.WorkingDirectory = folder, .UseShellExecute = False})
+        ' The child has an X server of its own: Mono's pointer query in the program under test, which
+        ' grabs the server, loops for ever when a window under the pointer vanishes mid-query.
+        Dim server = Process.Start(New ProcessStartInfo("Xvfb", "-displayfd 1 -nolisten tcp") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim display = ":" & server.StandardOutput.ReadLine()
+        Dim start = New ProcessStartInfo("mono", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "NoiseFigureMeter.exe")) With {.WorkingDirectory = folder, .UseShellExecute = False}
+        start.EnvironmentVariables("DISPLAY") = display
+        Dim child = Process.Start(start)
         Try
             Dim limit = DateTime.Now.AddSeconds(30)
             Do Until child.HasExited Or DateTime.Now > limit
-                Process.Start("xdotool", "mousemove 850 14 click 1").WaitForExit()
+                Dim click = New ProcessStartInfo("xdotool", "mousemove 850 14 click 1") With {.UseShellExecute = False}
+                click.EnvironmentVariables("DISPLAY") = display
+                Process.Start(click).WaitForExit()
                 child.WaitForExit(1000)
             Loop
             Assert.True(child.HasExited, "Exit ends the program")
             Assert.Equal(0, child.ExitCode)
         Finally
             If Not child.HasExited Then child.Kill()
+            server.Kill()
             IO.Directory.Delete(folder, True)
         End Try
     End Sub
