@@ -129,7 +129,7 @@ Public Class MeasurementForm
                 ' Escape clears whatever box has focus.
                 Me.ActiveControl.Text = ""
             Case Keys.Enter
-                If Mid(Me.ActiveControl.Name, 1, 1) = "H" Then
+                If Me.ActiveControl.Name Like "H#*" Then
                     If Band.SelectedItem = "Off" Then
                     Else
                         SpectrumForm._calibrationTable(nBand, Me.ActiveControl.TabIndex - 100) = Val(Me.ActiveControl.Text)
@@ -160,7 +160,7 @@ Public Class MeasurementForm
             Case Keys.PageUp
                 ' Str puts a leading space before values that are not negative, for example " 15".
                 Me.ActiveControl.Text = Str(Val(Me.ActiveControl.Text) + 10)
-                If Mid(Me.ActiveControl.Name, 1, 1) = "H" Then
+                If Me.ActiveControl.Name Like "H#*" Then
                     If Band.SelectedItem = "Off" Then
                     Else
                         SpectrumForm._calibrationTable(nBand, Me.ActiveControl.TabIndex - 100) = Val(Me.ActiveControl.Text)
@@ -168,7 +168,7 @@ Public Class MeasurementForm
                 End If
             Case Keys.PageDown
                 Me.ActiveControl.Text = Str(Val(Me.ActiveControl.Text) - 10)
-                If Mid(Me.ActiveControl.Name, 1, 1) = "H" Then
+                If Me.ActiveControl.Name Like "H#*" Then
                     If Band.SelectedItem = "Off" Then
                     Else
                         SpectrumForm._calibrationTable(nBand, Me.ActiveControl.TabIndex - 100) = Val(Me.ActiveControl.Text)
@@ -176,7 +176,7 @@ Public Class MeasurementForm
                 End If
             Case Keys.Up
                 Me.ActiveControl.Text = Str(Val(Me.ActiveControl.Text) + 1)
-                If Mid(Me.ActiveControl.Name, 1, 1) = "H" Then
+                If Me.ActiveControl.Name Like "H#*" Then
                     If Band.SelectedItem = "Off" Then
                     Else
                         SpectrumForm._calibrationTable(nBand, Me.ActiveControl.TabIndex - 100) = Val(Me.ActiveControl.Text)
@@ -184,7 +184,7 @@ Public Class MeasurementForm
                 End If
             Case Keys.Down
                 Me.ActiveControl.Text = Str(Val(Me.ActiveControl.Text) - 1)
-                If Mid(Me.ActiveControl.Name, 1, 1) = "H" Then
+                If Me.ActiveControl.Name Like "H#*" Then
                     If Band.SelectedItem = "Off" Then
                     Else
                         SpectrumForm._calibrationTable(nBand, Me.ActiveControl.TabIndex - 100) = Val(Me.ActiveControl.Text)

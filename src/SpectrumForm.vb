@@ -661,7 +661,7 @@ LoopP:
                     End If
                     '------ ローカーソル電平の　自動調整 --------
                     If MeasurementForm.AutoAdj.Checked And Val(Center.Text) Mod 1000 <> 0 Then
-                        If Mid(MeasurementForm.ActiveControl.Name, 1, 1) = "H" Then
+                        If MeasurementForm.ActiveControl.Name Like "H#*" Then
                             If MeasurementForm.Band.SelectedItem <> "Off" Then
                                 If Nab = 0 Then
                                     MeasurementForm.ActiveControl.Text = Val(MeasurementForm.ActiveControl.Text) + CInt((Peak - _plotTop) / _pixelsPerDb) - 10
@@ -699,13 +699,15 @@ LA:
         kk = MeasurementForm.ComP.SelectedIndex
         ' The port number is read from the 4th character on ('COM12' gives 12). Below 64 the next
         ' listed port is tried, wrapping to the first; landing on 64 or more goes back to index 0.
-        If Val(Mid(MeasurementForm.ComP.Text, 4)) < 64 Then
+        ' With no port listed the same empty name is tried again, letting events run meanwhile.
+        If MeasurementForm.ComP.Items.Count > 0 AndAlso Val(Mid(MeasurementForm.ComP.Text, 4)) < 64 Then
             MeasurementForm.ComP.SelectedIndex = (MeasurementForm.ComP.SelectedIndex + 1) Mod MeasurementForm.ComP.Items.Count
             If Val(Mid(MeasurementForm.ComP.Text, 4)) > 63 Then
                 MeasurementForm.ComP.SelectedIndex = 0
             End If
         End If
         Beep()
+        My.Application.DoEvents()
         Resume LoopP
     End Sub
 
@@ -1111,10 +1113,10 @@ ER2:
                     Center.Text = Format$(Zg, "#####.###")
                 Case "Right"
                     Center.Text = Format$(Zg, "#####.###")
-                    ' Moves the reference so the clicked level comes to the top. When Vs changes,
-                    ' Vs_ValueChanged turns F_Start into 2, and the layout pass still takes the
-                    ' new centre.
-                    Vs.Value = (Myy((_mouseX - _plotLeft) / _pixelsPerXStep) - _plotTop) / _pixelsPerDb + Vs.Value
+                    ' Moves the reference so the clicked level comes to the top, as far as Vs
+                    ' reaches. When Vs changes, Vs_ValueChanged turns F_Start into 2, and the
+                    ' layout pass still takes the new centre.
+                    Vs.Value = Math.Min(Math.Max((Myy((_mouseX - _plotLeft) / _pixelsPerXStep) - _plotTop) / _pixelsPerDb + Vs.Value, Vs.Minimum), Vs.Maximum)
             End Select
         End If
 

@@ -100,6 +100,11 @@ Public Class JobTests
         y = Trace()
         MouseDown(MouseButtons.Right, x)
         Assert.Equal(CInt((y(250) - 70) / 4.8), UI(Function() Main.Vs.Value))
+        ' On the 2 dB scale the floor lies far below the plot.
+        UI(Sub() Settings.Div.SelectedItem = "2")
+        Sweeps()
+        MouseDown(MouseButtons.Right, x)
+        Assert.Equal(79, UI(Function() Main.Vs.Value))
     End Sub
 
     <Fact>
@@ -176,6 +181,7 @@ Public Class JobTests
         Assert.Equal(" 4001", UI(Function() Settings.HT0.Text))
         Assert.Equal(" 4001", UI(Function() Main.Center.Text))
         Assert.Equal("1", UI(Function() Main.Span.Text))
+        Press(Settings, Settings.Hold, Keys.Enter)
         Press(Settings, Settings.H0, Keys.PageUp)
         Press(Settings, Settings.H0, Keys.Enter)
         Press(Settings, Settings.H1, Keys.Down)
@@ -242,6 +248,16 @@ Public Class JobTests
             Sweeps()
             Assert.Equal(250, PeakAt(Trace()))
         Next port
+        Dim ports = UI(Function() Settings.ComP.Items.Cast(Of Object).ToArray())
+        UI(Sub()
+               Settings.ComP.Items.Clear()
+               Settings.ComP.Text = ""
+           End Sub)
+        Press(Main, Main.Center, Keys.Enter)
+        Until(Function() Not UI(Function() Main.Sr.IsOpen), "the port closed, with none listed")
+        UI(Sub() Settings.ComP.Items.AddRange(ports))
+        Until(Function() UI(Function() Main.Sr.PortName) = "/dev/ttyUSB0" And Settings.ComP.Text = "/dev/ttyUSB0", "the port listed again")
+        Sweeps()
     End Sub
 
     <Fact>
