@@ -93,6 +93,7 @@ LoopP:
             '------- 定数の設定 --------
             nAve = 0
             MeasurementForm.Av.Checked = False
+            MeasurementForm.Av.Tag = 0
             ' Myy(500) is set only here; the Dot-mode erase of the last segment ends at it.
             For i = 0 To 512
                 Myy(i) = _plotBottom
@@ -725,7 +726,7 @@ LA:
 
         If MeasurementForm.SAVEs.Tag <> "Start" Then
             OpenFileDialog1.Filter = "*.txt|*.txt"
-            OpenFileDialog1.ShowDialog()
+            If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then OpenFileDialog1.FileName = ""
             _filePath = OpenFileDialog1.FileName
             If _filePath = "" Then
                 _filePath = "gigast.txt"
@@ -818,7 +819,7 @@ ER1:
         SaveFileDialog1.InitialDirectory = curdir
 
         SaveFileDialog1.Filter = "*.txt|*.txt"
-        SaveFileDialog1.ShowDialog()
+        If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then SaveFileDialog1.FileName = ""
         _filePath = SaveFileDialog1.FileName
         If _filePath = "" Then
             _filePath = "gigast.txt"

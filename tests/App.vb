@@ -128,14 +128,26 @@ Public Module App
     ''' any, then presses its accept or OK button.
     ''' </summary>
     Public Sub Answer(Optional ByVal choose As Action(Of Form) = Nothing)
-        Until(Function() UI(Function() Application.OpenForms.Cast(Of Form).Any(Function(f) f.Modal)), "a dialog")
+        Dim dialog = ShownDialog()
         UI(Sub()
-               Dim dialog = Application.OpenForms.Cast(Of Form).First(Function(f) f.Modal)
                If choose IsNot Nothing Then choose(dialog)
                Dim accept = If(dialog.AcceptButton, dialog.Controls.OfType(Of Button).First(Function(b) b.Text = "OK"))
                accept.PerformClick()
            End Sub)
     End Sub
+
+    ''' <summary>
+    ''' Closes the modal dialog the program shows, as a user cancels it.
+    ''' </summary>
+    Public Sub Cancel()
+        Dim dialog = ShownDialog()
+        UI(Sub() dialog.Close())
+    End Sub
+
+    Private Function ShownDialog() As Form
+        Until(Function() UI(Function() Application.OpenForms.Cast(Of Form).Any(Function(f) f.Modal)), "a dialog")
+        Return UI(Function() Application.OpenForms.Cast(Of Form).First(Function(f) f.Modal))
+    End Function
 
     ''' <summary>
     ''' Answers a file dialog with a file name typed into its name box, which has focus.

@@ -152,6 +152,16 @@ Public Class JobTests
         UI(Sub() Main.LoadToolStripMenuItem.PerformClick())
         Answer(file)
         Until(Function() UI(Function() Main.Center.Text) = " 500", "the loaded centre")
+        Press(Main, Main.Center, Keys.Up)
+        Dim tuned = UI(Function() Main.Center.Text)
+        UI(Sub() Main.LoadToolStripMenuItem.PerformClick())
+        Cancel()
+        Sweeps()
+        Assert.Equal(tuned, UI(Function() Main.Center.Text))
+        UI(Sub() Main.SaveToolStripMenuItem.PerformClick())
+        Cancel()
+        Sweeps()
+        Assert.Equal(lines, IO.File.ReadAllLines(file))
         IO.File.Delete(file)
     End Sub
 
@@ -235,6 +245,11 @@ Public Class JobTests
         UI(Sub() Main.Vs.Value = 10)
         Sweeps()
         Assert.InRange(y(100) - Trace()(100), 5, 30)
+        Press(Main, Main.Center, Keys.Enter)
+        Sweeps()
+        Assert.False(UI(Function() Settings.Av.Checked), "a full restart ends averaging")
+        Click(Settings.Av)
+        Assert.True(UI(Function() Settings.Av.Checked))
         Click(Settings.Av)
         Assert.False(UI(Function() Settings.Av.Checked))
     End Sub
