@@ -107,6 +107,7 @@ LoopP:
             Next i
             AdjCount = 0
             Do
+                If g IsNot Nothing Then g.Dispose()
                 g = Me.CreateGraphics()
                 'マトリクスの座標の決定
                 _plotBottom = Me.Height - 80
@@ -152,6 +153,7 @@ LoopP:
                 '背景色の指定
                 dMouse.BackColor = MeasurementForm.Back.BackColor
                 ' Sized to the whole window for SaveBmp's screen capture.
+                If _bmp IsNot Nothing Then _bmp.Dispose()
                 _bmp = New Bitmap(Me.Width, Me.Height)
                 ' Spans over 500 are cut to a multiple of 500 and swept in steps of 10000. mK then
                 ' counts steps, and each of the 500 points takes mK\500 readings. Example: 1200
@@ -572,9 +574,11 @@ LoopP:
                             Case "Line"
                                 myBrush = New SolidBrush(FillColor)
                                 g.FillRectangle(myBrush, _plotLeft + (_pixelsPerXStep * i), Myy(i), _pixelsPerXStep, _plotBottom - Myy(i))
+                                myBrush.Dispose()
                             Case "Dot"
                                 myPen = New Pen(FillColor)
                                 g.DrawLine(myPen, _plotLeft + (_pixelsPerXStep * i), Myy(i), _plotLeft + (_pixelsPerXStep * (i + 1)), Myy(i + 1))
+                                myPen.Dispose()
                         End Select
                         '---------　   測定値の表示  ----------------------------------------
                         Select Case Mode.Text
@@ -609,12 +613,14 @@ LoopP:
                             Case "Line"
                                 myBrush = New SolidBrush(MeasurementForm.Plot.BackColor)
                                 g.FillRectangle(myBrush, _plotLeft + (_pixelsPerXStep * i), XP0, _pixelsPerXStep, _plotBottom - XP0)
+                                myBrush.Dispose()
 
                             Case "Dot"
                                 myPen = New Pen(MeasurementForm.Plot.BackColor)
                                 If i > 0 Then
                                     g.DrawLine(myPen, _plotLeft + (_pixelsPerXStep * (i - 1)), Myy(i - 1), _plotLeft + (_pixelsPerXStep * i), XP0)
                                 End If
+                                myPen.Dispose()
                         End Select
                         Myy(i) = XP0
                         ' The smallest y is the highest point of the trace, used by the automatic
