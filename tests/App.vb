@@ -185,7 +185,6 @@ Public Module App
                Settings.Av.Checked = False
                Settings.Ic.Checked = False
                Settings.Ic.Tag = 0
-               Settings.Av.Tag = 0
                Settings.CenterStep.Text = "10"
                Settings.dBunit.Text = "dBm"
                Settings.OffSet.Text = "1000"
