@@ -22,7 +22,7 @@ Public Class MeasurementForm
     Private Sub ColorChange(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Back.Click, Hold.Click, Line.Click, Plot.Click
         ' The sender's BackColor is set late-bound, so this one handler serves all four colour
         ' buttons.
-        If MyColor.ShowDialog().ToString = "OK" Then sender.BackColor = MyColor.Color
+        If MyColor.ShowDialog() = DialogResult.OK Then sender.BackColor = MyColor.Color
         SpectrumForm.F_Start = 1
     End Sub
 

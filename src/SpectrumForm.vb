@@ -42,7 +42,7 @@ Public Class SpectrumForm
         Dim Nband As Integer, YDIV1 As Integer, Ng As Integer, mCen As Integer, j As Integer
         Dim g1 As Integer, Sweep_Position As Integer, nAve As Integer, FillColor As Color
         Dim i As Integer, Fx As Integer, fdat As Integer, Sweep_Nmax As Integer
-        Dim tmp(31) As Byte, kk As Integer, mK As Integer, min As Integer
+        Dim tmp(31) As Byte, mK As Integer, min As Integer
         Dim F_info As String, Gx As Single, SG_Freq As Single, Zval As Integer
         Dim swatch As New System.Diagnostics.Stopwatch
 
@@ -64,8 +64,7 @@ Public Class SpectrumForm
 
         ' Places this window's right edge, or half the screen width when that edge is past 80% of
         ' it: on a 1920-pixel screen, beyond 1536 moves to 960.
-        Dim screen As Rectangle = System.Windows.Forms.Screen.PrimaryScreen.Bounds
-        Dim SW As Integer = screen.Width
+        Dim SW As Integer = Screen.PrimaryScreen.Bounds.Width
         MeasurementForm.Left = Me.Left + Me.Width
         MeasurementForm.Visible = False
         If MeasurementForm.Left > SW * 0.8 Then
@@ -703,7 +702,6 @@ LoopP:
         Loop
 LA:
         '------CPUポートの指定------
-        kk = MeasurementForm.ComP.SelectedIndex
         ' The port number is read from the 4th character on ('COM12' gives 12). Below 64 the next
         ' listed port is tried, wrapping to the first; landing on 64 or more goes back to index 0.
         ' With no port listed the same empty name is tried again, letting events run meanwhile.
@@ -727,8 +725,7 @@ LA:
         Dim l(16) As String, i As Integer, j As Integer
         Dim r As Integer, g As Integer, b As Integer, hx As String
 
-        Dim curdir As String = System.IO.Directory.GetCurrentDirectory()
-        OpenFileDialog1.InitialDirectory = curdir
+        OpenFileDialog1.InitialDirectory = System.IO.Directory.GetCurrentDirectory()
 
         If MeasurementForm.SAVEs.Tag <> "Start" Then
             OpenFileDialog1.Filter = "*.txt|*.txt"
@@ -821,8 +818,7 @@ ER1:
         Dim i As Integer, l(16) As String, j As Integer
         Dim FS As String
 
-        Dim curdir As String = System.IO.Directory.GetCurrentDirectory()
-        SaveFileDialog1.InitialDirectory = curdir
+        SaveFileDialog1.InitialDirectory = System.IO.Directory.GetCurrentDirectory()
 
         SaveFileDialog1.Filter = "*.txt|*.txt"
         If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then SaveFileDialog1.FileName = ""
@@ -1115,10 +1111,10 @@ ER2:
             F_Start = 1
             ' Example: left 40, right 530, x 285 is halfway, giving start + span/2.
             Zg = _startFrequency + Val(Span.Text) * ((_mouseX - _plotLeft) / (_plotRight - _plotLeft))
-            Select Case Trim(e.Button.ToString)
-                Case "Left"
+            Select Case e.Button
+                Case MouseButtons.Left
                     Center.Text = Format$(Zg, "#####.###")
-                Case "Right"
+                Case MouseButtons.Right
                     Center.Text = Format$(Zg, "#####.###")
                     ' Moves the reference so the clicked level comes to the top, as far as Vs
                     ' reaches. When Vs changes, Vs_ValueChanged turns F_Start into 2, and the
