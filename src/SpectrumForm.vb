@@ -35,15 +35,15 @@ Public Class SpectrumForm
     Dim Myy(512) As Integer, _bmp As Bitmap, g As Graphics
 
     Private Sub SpectrumForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim Nab As Integer, XP0 As Integer, Flash3 As Integer, ENR As Integer
+        Dim imagePhase As Integer, pointY As Integer, noisePhase As Integer, rbwCorrection As Integer
         Dim avA(12000) As Integer, avB(12000) As Integer, Y(512) As Integer
         Dim AdjCount As Integer, Y0 As Integer, buf(100) As Byte
         Dim myBrush As Brush, myFont As Font, myPen As Pen
-        Dim Nband As Integer, YDIV1 As Integer, Ng As Integer, mCen As Integer, j As Integer
-        Dim g1 As Integer, Sweep_Position As Integer, nAve As Integer, FillColor As Color
+        Dim Nband As Integer, column As Integer, Ng As Integer, mCen As Integer, j As Integer
+        Dim gridX As Integer, lineY As Integer, nAve As Integer, FillColor As Color
         Dim i As Integer, Fx As Integer, fdat As Integer, Sweep_Nmax As Integer
         Dim tmp(31) As Byte, mK As Integer, min As Integer
-        Dim F_info As String, Gx As Single, SG_Freq As Single, Zval As Integer
+        Dim F_info As String, Gx As Single, SG_Freq As Single, startValue As Integer
         Dim swatch As New System.Diagnostics.Stopwatch
 
         ' Every run-time error in this loop ends up at LA, including serial timeouts and file
@@ -173,7 +173,7 @@ LoopP:
 
                 ' And &H7FFFFFFF clears the sign bit, so a start below zero (down to Fmin) is sent
                 ' as its low 31 bits.
-                Zval = _startFrequency * 10000 And &H7FFFFFFF
+                startValue = _startFrequency * 10000 And &H7FFFFFFF
                 ' Example: step 1000 with RBW 180 gives 1000/900, which rounds to 1.
                 min = _frequencyStep / (5 * Val(RBW.Text))
                 _dBSuffix = ""
@@ -189,20 +189,20 @@ LoopP:
                                 Case Is > Fmax : mCen = Fmax
                                 Case 0 To Fmax
                                     Nband = (mCen \ 1000) Mod 13
-                                    YDIV1 = (mCen \ 100) Mod 10
+                                    column = (mCen \ 100) Mod 10
                                     Ng = mCen Mod 100
                                     ' Linear interpolation in 100-unit steps inside each 1000-unit
                                     ' band, using columns 0-10. Example: mCen 1234 gives band 1,
                                     ' column 2, Ng 34 and Gx = (T(1,3) - T(1,2))*34/100.
-                                    Gx = (_calibrationTable(Nband, YDIV1 + 1) - _calibrationTable(Nband, YDIV1)) * Ng / 100
+                                    Gx = (_calibrationTable(Nband, column + 1) - _calibrationTable(Nband, column)) * Ng / 100
                                     Select Case MeasurementForm.Div.Text
                                         Case "10"
-                                            Y(i) = (_calibrationTable(Nband, YDIV1) + Gx) * _pixelsPerDb
+                                            Y(i) = (_calibrationTable(Nband, column) + Gx) * _pixelsPerDb
                                         Case "2"
                                             ' The x5 stretch applied later covers the whole term,
                                             ' so on the 2 dB scale the correction is divided by 5
                                             ' first.
-                                            Y(i) = (_calibrationTable(Nband, YDIV1) + Gx) * _pixelsPerDb / 5
+                                            Y(i) = (_calibrationTable(Nband, column) + Gx) * _pixelsPerDb / 5
                                     End Select
                             End Select
                         Next i
@@ -240,11 +240,11 @@ LoopP:
                 End Select
                 '----------------
                 tmp(0) = &H55
-                tmp(1) = Zval Mod 256
+                tmp(1) = startValue Mod 256
                 ' \ binds tighter than Mod, so each line takes one byte of the value.
-                tmp(2) = Zval \ 256 Mod 256
-                tmp(3) = Zval \ 65536 Mod 256
-                tmp(4) = Zval \ 16777216 Mod 256
+                tmp(2) = startValue \ 256 Mod 256
+                tmp(3) = startValue \ 65536 Mod 256
+                tmp(4) = startValue \ 16777216 Mod 256
                 tmp(5) = _frequencyStep Mod 256
                 tmp(6) = _frequencyStep \ 256 Mod 256
                 tmp(7) = mK Mod 256
@@ -310,41 +310,41 @@ LoopP:
                     '------ NOISE 測定の場合 -----
                     Select Case Mode.Text
                         Case "NF"
-                            ' Flash3 is toggled only after the bit is chosen, so readings stored
-                            ' while Flash3 is 0 (avA) come from the frame sent with bit 2 set, and
-                            ' avB from the frame with it clear; NF plots avA minus avB.
-                            If Flash3 = 1 Then
-                                tmp(14) = tmp(14) Or Flash3 * 4
+                            ' noisePhase is toggled only after the bit is chosen, so readings
+                            ' stored while noisePhase is 0 (avA) come from the frame sent with bit
+                            ' 2 set, and avB from the frame with it clear; NF plots avA minus avB.
+                            If noisePhase = 1 Then
+                                tmp(14) = tmp(14) Or noisePhase * 4
                             Else
                                 tmp(14) = tmp(14) And &HFB
                             End If
-                            Flash3 = (Flash3 + 1) Mod 2
-                            Nab = 0
+                            noisePhase = (noisePhase + 1) Mod 2
+                            imagePhase = 0
                             ' Setting RBW.Text to another item fires SpectrumForm_Changed, which
                             ' sets F_Start = 1 and clears Flat, Pause and Hold.
                             RBW.Text = "180"
                             RBW.Visible = False
                         Case "Off", "SG"
                             '------発振器をOnにする----
-                            If Nab = 1 Then
-                                tmp(14) = tmp(14) Or Nab * 8
+                            If imagePhase = 1 Then
+                                tmp(14) = tmp(14) Or imagePhase * 8
                             Else
                                 tmp(14) = tmp(14) And &HF7
                             End If
-                            Nab = (Nab + 1) Mod 2
-                            Flash3 = 0
+                            imagePhase = (imagePhase + 1) Mod 2
+                            noisePhase = 0
                             RBW.Visible = True
                             ' Spans over 50 only allow RBW 180 here.
                             If Val(Span.Text) > 50 Then RBW.Text = "180"
                         Case "TG"
                             '------発振器をOnにする----
-                            If Nab = 1 Then
-                                tmp(14) = tmp(14) Or Nab * 8
+                            If imagePhase = 1 Then
+                                tmp(14) = tmp(14) Or imagePhase * 8
                             Else
                                 tmp(14) = tmp(14) And &HF7
                             End If
-                            Nab = (Nab + 1) Mod 2
-                            Flash3 = 0
+                            imagePhase = (imagePhase + 1) Mod 2
+                            noisePhase = 0
                             RBW.Text = "180"
                             RBW.Visible = False
                     End Select
@@ -416,16 +416,16 @@ LoopP:
 
                     ' Eight divisions, labelled downward from 0 in steps of 10 or 2, up to 80 or
                     ' 16.
-                    For Sweep_Position = _plotTop To _plotBottom Step (_plotBottom - _plotTop) \ 8
-                        g.DrawLine(myPen, _plotLeft, Sweep_Position, _plotRight, Sweep_Position)
+                    For lineY = _plotTop To _plotBottom Step (_plotBottom - _plotTop) \ 8
+                        g.DrawLine(myPen, _plotLeft, lineY, _plotRight, lineY)
                         Select Case MeasurementForm.Div.Text
                             Case "10"
-                                F_info = Format$(10 * ((Sweep_Position - _plotTop) \ ((_plotBottom - _plotTop) \ 8)), "#0")
+                                F_info = Format$(10 * ((lineY - _plotTop) \ ((_plotBottom - _plotTop) \ 8)), "#0")
                             Case "2"
-                                F_info = Format$(2 * ((Sweep_Position - _plotTop) \ ((_plotBottom - _plotTop) \ 8)), "#0")
+                                F_info = Format$(2 * ((lineY - _plotTop) \ ((_plotBottom - _plotTop) \ 8)), "#0")
                         End Select
-                        g.DrawString(F_info, myFont, myBrush, _plotLeft - 22, Sweep_Position - 6)
-                    Next Sweep_Position
+                        g.DrawString(F_info, myFont, myBrush, _plotLeft - 22, lineY - 6)
+                    Next lineY
                     '------ sweep の表示 -----------
                     g.DrawString("Center", myFont, myBrush, _plotRight + 20, _plotTop - 10)
                     g.DrawString(" Span", myFont, myBrush, _plotRight + 20, _plotTop + 25)
@@ -438,9 +438,9 @@ LoopP:
                     g.DrawString("Pause", myFont, myBrush, _plotRight + 2, _plotTop + 165)
                     g.DrawString("Hold", myFont, myBrush, _plotRight + 45, _plotTop + 165)
 
-                    For g1 = _plotLeft To _plotRight Step (_plotRight - _plotLeft) / 10
-                        g.DrawLine(myPen, g1, _plotTop, g1, _plotBottom)
-                    Next g1
+                    For gridX = _plotLeft To _plotRight Step (_plotRight - _plotLeft) / 10
+                        g.DrawLine(myPen, gridX, _plotTop, gridX, _plotBottom)
+                    Next gridX
                     '-----計測開始の表示 ----------
                     If F_Start <> 3 Then
                         dMouse.ForeColor = Color.Black
@@ -483,11 +483,11 @@ LoopP:
                     '------- GID の表示 20 -----------
                     Select Case RBW.Text
                         Case "180"
-                            ENR = 0
+                            rbwCorrection = 0
                         Case "30"
-                            ENR = Val(MeasurementForm.RBW30.Text)
+                            rbwCorrection = Val(MeasurementForm.RBW30.Text)
                         Case "15"
-                            ENR = Val(MeasurementForm.RBW15.Text)
+                            rbwCorrection = Val(MeasurementForm.RBW15.Text)
                     End Select
                     myBrush = New SolidBrush(Color.Black)
                     F_info = Str(Val(MeasurementForm.dBvalue.Text) - Vs.Value) + _dBSuffix + "     " + Str(min)
@@ -528,7 +528,7 @@ LoopP:
                                 Fx = i * Sweep_Nmax + fdat \ 2 - 1
                                 Select Case Mode.Text
                                     Case "NF"
-                                        Select Case Flash3
+                                        Select Case noisePhase
                                             Case 0
                                                 avA(Fx) = buf(fdat - 1) + buf(fdat) * 256
                                             Case 1
@@ -540,8 +540,8 @@ LoopP:
                                         If _peakData(i) < Y0 Then _peakData(i) = Y0
 
                                     Case "Off", "TG", "SG"
-                                        If MeasurementForm.Ic.Checked = False Then Nab = 1
-                                        Select Case Nab
+                                        If MeasurementForm.Ic.Checked = False Then imagePhase = 1
+                                        Select Case imagePhase
                                             Case 0
                                                 avA(Fx) = buf(fdat - 1) + buf(fdat) * 256
                                             Case 1
@@ -553,9 +553,9 @@ LoopP:
                                         Else
                                             Y0 = avA(Fx)
                                         End If
-                                        ' With Ic unchecked, Nab stays 1 after the sweep, so every
-                                        ' later frame goes out with bit 3 set and only avB is
-                                        ' stored and plotted.
+                                        ' With Ic unchecked, imagePhase stays 1 after the sweep, so
+                                        ' every later frame goes out with bit 3 set and only avB
+                                        ' is stored and plotted.
                                         If MeasurementForm.Ic.Checked = False Then
                                             Y0 = avB(Fx)
                                         End If
@@ -585,20 +585,20 @@ LoopP:
                                 ' x5 - 280 equals 5*(y - 70) + 70. It stretches distances below y
                                 ' = 70 (the initial _plotTop) fivefold for the 2 dB scale, so it
                                 ' is tied to _plotTop being 70.
-                                XP0 = (_plotBottom - (_pixelsPerUnit * _peakData(i)) - _pixelsPerDb * (80 - Val(MeasurementForm.ENR.Text) / 10)) * 5 - 280
+                                pointY = (_plotBottom - (_pixelsPerUnit * _peakData(i)) - _pixelsPerDb * (80 - Val(MeasurementForm.ENR.Text) / 10)) * 5 - 280
                             Case "TG"
                                 Select Case MeasurementForm.Div.Text
                                     Case "10"
-                                        XP0 = _plotBottom - (_pixelsPerUnit * _peakData(i)) + _pixelsPerDb * (Val(MeasurementForm.BiasC.Text) - Vs.Value) - Y(i)
+                                        pointY = _plotBottom - (_pixelsPerUnit * _peakData(i)) + _pixelsPerDb * (Val(MeasurementForm.BiasC.Text) - Vs.Value) - Y(i)
                                     Case "2"
-                                        XP0 = (_plotBottom - (_pixelsPerUnit * _peakData(i)) + _pixelsPerDb * (Val(MeasurementForm.BiasC.Text) - Vs.Value) - Y(i)) * 5 - 280
+                                        pointY = (_plotBottom - (_pixelsPerUnit * _peakData(i)) + _pixelsPerDb * (Val(MeasurementForm.BiasC.Text) - Vs.Value) - Y(i)) * 5 - 280
                                 End Select
                             Case "Off", "SG"
                                 Select Case MeasurementForm.Div.Text
                                     Case "10"
-                                        XP0 = _plotBottom - (_pixelsPerUnit * _peakData(i)) + _pixelsPerDb * (Val(MeasurementForm.BiasC.Text) - Vs.Value - ENR) - Y(i)
+                                        pointY = _plotBottom - (_pixelsPerUnit * _peakData(i)) + _pixelsPerDb * (Val(MeasurementForm.BiasC.Text) - Vs.Value - rbwCorrection) - Y(i)
                                     Case "2"
-                                        XP0 = (_plotBottom - (_pixelsPerUnit * _peakData(i)) + _pixelsPerDb * (Val(MeasurementForm.BiasC.Text) - Vs.Value - ENR + 1.5) - Y(i)) * 5 - 280
+                                        pointY = (_plotBottom - (_pixelsPerUnit * _peakData(i)) + _pixelsPerDb * (Val(MeasurementForm.BiasC.Text) - Vs.Value - rbwCorrection + 1.5) - Y(i)) * 5 - 280
                                 End Select
                         End Select
 
@@ -606,25 +606,25 @@ LoopP:
                         ' nAve is reset only at LoopP, so a pass through F_Start = 2 keeps
                         ' averaging.
                         If MeasurementForm.Av.Checked Then
-                            XP0 = (nAve * Myy(i) + XP0) / (nAve + 1)
+                            pointY = (nAve * Myy(i) + pointY) / (nAve + 1)
                         End If
                         Select Case MeasurementForm.Gmode.Text
                             Case "Line"
                                 myBrush = New SolidBrush(MeasurementForm.Plot.BackColor)
-                                g.FillRectangle(myBrush, _plotLeft + (_pixelsPerXStep * i), XP0, _pixelsPerXStep, _plotBottom - XP0)
+                                g.FillRectangle(myBrush, _plotLeft + (_pixelsPerXStep * i), pointY, _pixelsPerXStep, _plotBottom - pointY)
                                 myBrush.Dispose()
 
                             Case "Dot"
                                 myPen = New Pen(MeasurementForm.Plot.BackColor)
                                 If i > 0 Then
-                                    g.DrawLine(myPen, _plotLeft + (_pixelsPerXStep * (i - 1)), Myy(i - 1), _plotLeft + (_pixelsPerXStep * i), XP0)
+                                    g.DrawLine(myPen, _plotLeft + (_pixelsPerXStep * (i - 1)), Myy(i - 1), _plotLeft + (_pixelsPerXStep * i), pointY)
                                 End If
                                 myPen.Dispose()
                         End Select
-                        Myy(i) = XP0
+                        Myy(i) = pointY
                         ' The smallest y is the highest point of the trace, used by the automatic
                         ' adjustment.
-                        If Peak - XP0 > 0 Then Peak = XP0
+                        If Peak - pointY > 0 Then Peak = pointY
                         Call MouseDisp() ' Display mouse position
                         '-------------------------------------------------------------
                     Next i
@@ -635,9 +635,9 @@ LoopP:
 
                     If Mode.Text = "TG" Then
                         ' Marks the Flat reference level, where a Flat-corrected TG trace settles.
-                        Sweep_Position = _plotTop + (Vs.Value * _pixelsPerDb)
+                        lineY = _plotTop + (Vs.Value * _pixelsPerDb)
                         myBrush = New SolidBrush(Color.Green)
-                        g.FillRectangle(myBrush, _plotLeft, Sweep_Position, _plotRight - _plotLeft, _pixelsPerUnit * 15)
+                        g.FillRectangle(myBrush, _plotLeft, lineY, _plotRight - _plotLeft, _pixelsPerUnit * 15)
                     End If
                     '---------------------------------------------------------
                     If F_Pause.Checked = True Then
@@ -669,7 +669,7 @@ LoopP:
                     If MeasurementForm.AutoAdj.Checked And Val(Center.Text) Mod 1000 <> 0 Then
                         If MeasurementForm.ActiveControl.Name Like "H#*" Then
                             If MeasurementForm.Band.SelectedItem <> "Off" Then
-                                If Nab = 0 Then
+                                If imagePhase = 0 Then
                                     MeasurementForm.ActiveControl.Text = Val(MeasurementForm.ActiveControl.Text) + CInt((Peak - _plotTop) / _pixelsPerDb) - 10
                                     _calibrationTable(MeasurementForm.nBand, MeasurementForm.ActiveControl.TabIndex - 100) = Val(MeasurementForm.ActiveControl.Text)
                                     AdjCount = AdjCount + 1
@@ -1104,18 +1104,18 @@ ER2:
     End Sub
 
     Private Sub SpectrumForm_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
-        Dim Zg As Single, i As Integer
+        Dim clickedFrequency As Single, i As Integer
         _mouseX = Me.PointToClient(MousePosition).X
         _mouseY = Me.PointToClient(MousePosition).Y
         If ((_mouseX >= _plotLeft) And (_mouseX <= _plotRight)) And ((_mouseY <= _plotBottom) And (_mouseY >= _plotTop)) Then
             F_Start = 1
             ' Example: left 40, right 530, x 285 is halfway, giving start + span/2.
-            Zg = _startFrequency + Val(Span.Text) * ((_mouseX - _plotLeft) / (_plotRight - _plotLeft))
+            clickedFrequency = _startFrequency + Val(Span.Text) * ((_mouseX - _plotLeft) / (_plotRight - _plotLeft))
             Select Case e.Button
                 Case MouseButtons.Left
-                    Center.Text = Format$(Zg, "#####.###")
+                    Center.Text = Format$(clickedFrequency, "#####.###")
                 Case MouseButtons.Right
-                    Center.Text = Format$(Zg, "#####.###")
+                    Center.Text = Format$(clickedFrequency, "#####.###")
                     ' Moves the reference so the clicked level comes to the top, as far as Vs
                     ' reaches. When Vs changes, Vs_ValueChanged turns F_Start into 2, and the
                     ' layout pass still takes the new centre.
@@ -1188,8 +1188,8 @@ ER2:
     ''' halves of the readout stay blank.
     ''' </summary>
     Private Sub MouseDisp()
-        Dim fc As Single, ft As Single, fdsp As Single, zm0 As String = "            "
-        Dim zm1 As String = "            "
+        Dim fc As Single, ft As Single, fdsp As Single, frequencyText As String = "            "
+        Dim levelText As String = "            "
 
         _mouseX = Me.PointToClient(MousePosition).X
         _mouseY = Me.PointToClient(MousePosition).Y
@@ -1205,7 +1205,7 @@ ER2:
                     ' '-' reads the axis from the right, matching the reversed labels.
                     fc = (((_startFrequency + Val(MeasurementForm.OffSet.Text) + ((_plotRight - _mouseX) * Val(Span.Text)) / (_plotRight - _plotLeft)) * 10000) \ _frequencyStep) * _frequencyStep
             End Select
-            zm0 = Format$(fc / 10000, "###0.###") + "MHz"
+            frequencyText = Format$(fc / 10000, "###0.###") + "MHz"
             ' With Flat the reference term changes sign; on the 2 dB scale it is also scaled to
             ' -0.2.
             If F_Flat.Checked Then fdsp = -1 Else fdsp = 1
@@ -1223,8 +1223,8 @@ ER2:
             End If
             ' _dBSuffix becomes part of the format string, so 0, #, %, . or , in the unit text
             ' would act as format symbols.
-            zm1 = Format$(-ft, "##0.#" + _dBSuffix)
+            levelText = Format$(-ft, "##0.#" + _dBSuffix)
         End If
-        dMouse.Text = zm0 + "/" + zm1
+        dMouse.Text = frequencyText + "/" + levelText
     End Sub
 End Class
