@@ -563,7 +563,7 @@ LoopP:
                                 End Select
                             End If
                         Next fdat
-                        '--------- Discpray Background Color -------------------
+                        '--------- Display Background Color -------------------
                         If F_Hold.Checked Then
                             FillColor = MeasurementForm.Hold.BackColor
                         Else
@@ -737,7 +737,7 @@ LA:
             End If
         End If
         MeasurementForm.SAVEs.Tag = ""
-        '(RED) (GEREEN) (BLUE)
+        '(RED) (GREEN) (BLUE)
         Using MyReader1 As New Microsoft.VisualBasic.FileIO.TextFieldParser(_filePath)
             MyReader1.TextFieldType = FileIO.FieldType.FixedWidth
             MyReader1.SetFieldWidths(6, 6, 6, 6, 6, 6, 6, 6, 6, 6, 6, 6, 6, 6, 6, 6, 1)
@@ -830,7 +830,7 @@ ER1:
         Using MyStream As System.IO.StreamWriter = System.IO.File.CreateText(_filePath)
             '----------------------------------------------------
 
-            '(RED) (GEREEN) (BLUE)
+            '(RED) (GREEN) (BLUE)
             l(0) = Str(CLng(1000 * Val(Center.Text)) \ 1000)
             l(1) = Str(1000 * Val(Center.Text) Mod 1000)
             l(2) = Str(CLng(1000 * Val(Span.Text)) \ 1000)
