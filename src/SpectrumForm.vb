@@ -221,15 +221,15 @@ LoopP:
                             If F_Flat.Checked And Not F_Hold.Checked Then
                                 Select Case MeasurementForm.Div.Text
                                     Case "10"
-                                        ' Myy holds the last trace and 70 is the initial _plotTop,
-                                        ' so Y(i) is each point's distance below the top less the
-                                        ' Vs offset. Subtracting it later plots an unchanged
-                                        ' response as a flat line at _plotTop + Vs*_pixelsPerDb.
+                                        ' Myy holds the last trace, so Y(i) is each point's distance
+                                        ' below _plotTop less the Vs offset. Subtracting it later
+                                        ' plots an unchanged response as a flat line at _plotTop +
+                                        ' Vs*_pixelsPerDb.
                                         ' With Flat and Hold both checked, Y is not recomputed and
                                         ' the earlier reference stays.
-                                        Y(i) = Myy(i) - _pixelsPerDb * Vs.Value - 70
+                                        Y(i) = Myy(i) - _pixelsPerDb * Vs.Value - _plotTop
                                     Case "2"
-                                        Y(i) = (Myy(i) - _pixelsPerDb * Vs.Value - 70) / 5
+                                        Y(i) = (Myy(i) - _pixelsPerDb * Vs.Value - _plotTop) / 5
                                 End Select
                             Else
                                 If Not F_Flat.Checked Then
